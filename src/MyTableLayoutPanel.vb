@@ -233,7 +233,7 @@ Public Class MyTableLayoutPanel
 
         ' In normal and normal-editing modes a Letter key ignores its saved Text and takes its
         ' plain and shifted text from its left-click scan code.
-        If blnTypingMode = VKButton.Mode.NormalKeyboard OrElse blnTypingMode = VKButton.Mode.EditingNormalButton Then
+        If blnTypingMode = VKButton.Mode.NormalButton OrElse blnTypingMode = VKButton.Mode.EditingNormalButton Then
             If objVKB.Options.Type = VKButton.KeyType.Letter Then
                 objVKB.Options.Text = KeyCodeTranslator.GetKeyText(objVKB.Options.StrokeOnLeftClick.ScanCode, False, False)
                 objVKB.Options.ShiftText = KeyCodeTranslator.GetKeyText(objVKB.Options.StrokeOnLeftClick.ScanCode, True, False)
@@ -585,7 +585,7 @@ Public Class MyTableLayoutPanel
         Next
         Me.RowStyles.Clear()
         For y As Integer = 1 To Me.RowCount
-            Me.RowStyles.Add(New ColumnStyle(SizeType.Percent, 50))
+            Me.RowStyles.Add(New RowStyle(SizeType.Percent, 50))
         Next
 
         Me.ResumeLayout()

@@ -20,6 +20,23 @@ Public Class VKButton
         EditingNormalButton
         EditingHotkeyButton
     End Enum
+
+    ''' <summary>
+    ''' Program commands, the negative codes that ScanCodeList lists under Program Commands.
+    ''' </summary>
+    Public Enum SpecialActionCode
+        [Exit] = -1
+        Minimize = -2
+        ShowOptions = -3
+        ShowMenu = -4
+        Opacity_Up = -5
+        Opacity_Down = -6
+        MoveToTopLeft = -7
+        MoveToTopRight = -8
+        MoveToBottomLeft = -9
+        MoveToBottomRight = -10
+        EditKeyboard = -11
+    End Enum
 #End Region
 
 #Region "Public Variables"

@@ -258,7 +258,7 @@ Public Class frmKeyboardEditor
             e.Cancel = True
         ElseIf ur = DocumentTrack.UserResponse.SaveAndExit Then
             Me.tblEditorTable.Save(Me.mDocumentTrack.FileName)
-        ElseIf ur = DocumentTrack.UserResponse.ExitWithoutSave Then
+        ElseIf ur = DocumentTrack.UserResponse.ExitWithoutSaving Then
             ' A plain exit adds 1 and every recorded change adds 2. FormClosed reloads the main
             ' form only when the total is above 1, so after any change it reloads from FileName,
             ' saved or not.
@@ -453,7 +453,7 @@ Public Class frmKeyboardEditor
         If ur = DocumentTrack.UserResponse.SaveAndExit Then
             Me.tblEditorTable.Save(Me.mDocumentTrack.FileName)
             CreateNewFile()
-        ElseIf ur = DocumentTrack.UserResponse.ExitWithoutSave Then
+        ElseIf ur = DocumentTrack.UserResponse.ExitWithoutSaving Then
             CreateNewFile()
         End If
     End Sub
