@@ -70,6 +70,11 @@ Friend Module Ui
         Return f
     End Function
 
+    ''' <summary>A Settings.ini with the given "key=value" lines in the program's section.</summary>
+    Public Function Ini(ByVal ParamArray lines As String()) As String
+        Return "[" & vkb.Common.gstrApplicationTitle & "]" & vbCrLf & String.Join(vbCrLf, lines) & vbCrLf
+    End Function
+
     Public Sub CloseMain()
         For Each f As Form In Application.OpenForms.Cast(Of Form).ToArray()
             If TypeOf f IsNot vkb.frmMain Then f.Close()
