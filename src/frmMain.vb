@@ -1411,6 +1411,7 @@ Partial Public Class frmMain
     ''' file.
     ''' </summary>
     Public Sub SaveNewWord()
+        ReadDictionaryFile()
         Dim t As String = frmAddWord.TextBox1.Text
         frmAddWord.Hide()
 
@@ -1465,7 +1466,7 @@ Partial Public Class frmMain
             Dim j As Integer = mstrMostUsedWords.Length
             ReDim Preserve mstrMostUsedWords(j)
             mstrMostUsedWords(j) = t & "|1"
-            lvMostUsed.Items.Add(t)
+            lvMostUsed.Items.Add(t).Tag = "|1"
             ' The array is sorted again so later binary searches still work.
             Array.Sort(mstrMostUsedWords)
             File.WriteAllLines(mstrMostUsedWordsFile, mstrMostUsedWords, Encoding.UTF8)

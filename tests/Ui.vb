@@ -31,7 +31,7 @@ Friend Module Ui
                       End Try
                       done.Set()
                   End Sub)
-        If Not done.Wait(120000) Then Throw New TimeoutException("The UI thread did not finish.")
+        If Not done.Wait(30000) Then Throw New TimeoutException("The UI thread did not finish; open: " & String.Join(", ", Application.OpenForms.Cast(Of Form).Select(Function(x) x.GetType.Name & " " & x.Text)))
         If err IsNot Nothing Then ExceptionDispatchInfo.Capture(err).Throw()
     End Sub
 
@@ -55,12 +55,14 @@ Friend Module Ui
     ''' Closes a running main window (which saves Settings.ini), writes the given Settings.ini
     ''' (Nothing keeps the file), clears the key log and shows a new main window.
     ''' </summary>
-    Public Function StartMain(Optional ByVal ini As String = Nothing, Optional ByVal dictionary As String = "hello" & vbLf & "help" & vbLf & "helper" & vbLf & "world") As vkb.frmMain
+    Public Function StartMain(Optional ByVal ini As String = Nothing, Optional ByVal dictionary As String = "hello" & vbLf & "help" & vbLf & "helper" & vbLf & "world", Optional ByVal history As String = Nothing) As vkb.frmMain
         CloseMain()
+        LastMessage = Nothing
         If ini IsNot Nothing Then File.WriteAllText(IniFile, ini)
         Directory.CreateDirectory(Path.Combine(Folder, "Data"))
         File.WriteAllText(Path.Combine(Folder, "Data", "Dictionary.txt"), dictionary)
         File.Delete(Path.Combine(Folder, "Data", "History.txt"))
+        If history IsNot Nothing Then File.WriteAllText(Path.Combine(Folder, "Data", "History.txt"), history)
         Environment.SetEnvironmentVariable("USER32_STANDIN_LOG", KeyLog)
         File.Delete(KeyLog)
         Dim f As vkb.frmMain = Global.vkb.My.MyProject.Forms.frmMain
@@ -76,10 +78,18 @@ Friend Module Ui
     End Function
 
     Public Sub CloseMain()
-        For Each f As Form In Application.OpenForms.Cast(Of Form).ToArray()
-            If TypeOf f IsNot vkb.frmMain Then f.Close()
+        For Each other As Form In Application.OpenForms.Cast(Of Form).ToArray()
+            If TypeOf other IsNot vkb.frmMain Then other.Close()
         Next
-        If Global.vkb.My.MyProject.Forms.m_frmMain IsNot Nothing Then Global.vkb.My.MyProject.Forms.frmMain.Close()
+        Dim f As vkb.frmMain = Global.vkb.My.MyProject.Forms.m_frmMain
+        If f IsNot Nothing Then
+            f.Close()
+            ' The program ends with its main window; here the next test starts a new one, so the
+            ' closed window's timers are stopped as the end of the process would stop them.
+            For Each fld As FieldInfo In GetType(vkb.frmMain).GetFields(BindingFlags.NonPublic Or BindingFlags.Instance)
+                If fld.FieldType Is GetType(System.Windows.Forms.Timer) Then CType(fld.GetValue(f), System.Windows.Forms.Timer).Stop()
+            Next
+        End If
         Pump(50)
     End Sub
 
@@ -103,6 +113,18 @@ Friend Module Ui
         Raise(ctl, "MouseDown", e)
         Raise(ctl, "MouseClick", e)
         Raise(ctl, "MouseUp", e)
+    End Sub
+
+    ''' <summary>The text of the last message box that AnswerMessage answered.</summary>
+    Public LastMessage As String
+
+    ''' <summary>Answers the next message box with the given result and keeps its text.</summary>
+    Public Sub AnswerMessage(ByVal result As DialogResult)
+        LastMessage = Nothing
+        WhenShown("MessageBoxForm", Sub(m)
+                                        LastMessage = CStr(m.GetType.GetField("msgbox_text", BindingFlags.NonPublic Or BindingFlags.Instance).GetValue(m))
+                                        m.DialogResult = result
+                                    End Sub)
     End Sub
 
     ''' <summary>
