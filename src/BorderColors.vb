@@ -133,7 +133,7 @@ Public Class pgUIBorderColor
                 End If
                 ' Pass the value to the color editor.
                 ' Display the UI editor and collect the user-selected value.
-                Dim s As Color = DirectCast(ce.EditValue(CType(editorService, IServiceProvider), c), Color)
+                Dim s As Color = DirectCast(ce.EditValue(provider, c), Color)
 
                 ' An empty result keeps the four existing sides, while any chosen colour is
                 ' applied to all four.

@@ -595,6 +595,18 @@ Public Class MyTableLayoutPanel
 #Region "Empty Buttons Cells"
 
     ''' <summary>
+    ''' The key that covers the cell, as Windows Forms answers on Windows. Mono's own answer is only
+    ''' the key whose first cell it is, so the other cells of a wide key would look free.
+    ''' </summary>
+    Public Shadows Function GetControlFromPosition(ByVal column As Integer, ByVal row As Integer) As Control
+        For Each c As Control In Me.Controls
+            Dim p As TableLayoutPanelCellPosition = Me.GetCellPosition(c)
+            If column >= p.Column AndAlso column < p.Column + Me.GetColumnSpan(c) AndAlso row >= p.Row AndAlso row < p.Row + Me.GetRowSpan(c) Then Return c
+        Next
+        Return Nothing
+    End Function
+
+    ''' <summary>
     ''' gets first empty celll starting from left top corner 
     ''' </summary>
     Public Function GetFirstEmptyCell() As CellData

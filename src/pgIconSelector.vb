@@ -22,6 +22,7 @@ Public Class pgIconSelector
         For Each btn As VKButton In SelectedButtons
             btn.Options.Icon = Nothing
         Next
+        SelectedImage = Nothing
 
         mEditorService.CloseDropDown()
     End Sub
@@ -83,9 +84,10 @@ Public Class pgUIIconSelector
                     End If
                     ' Blocks until a handler calls CloseDropDown or the drop-down loses focus.
                     edSrv.DropDownControl(IconSelector)
-                    ' When nothing is selected, this falls through to the base call, which returns
-                    ' the value unchanged.
-                    If IconSelector.SelectedImage IsNot Nothing Then Return IconSelector.SelectedImage
+                    ' SelectedImage is the current value unless a pick or Remove changed it. It is
+                    ' returned even when Remove cleared it, because Mono's grid sets any returned
+                    ' value that differs from the property's value at that moment.
+                    Return IconSelector.SelectedImage
                 End Using
             End If
         End If

@@ -50,6 +50,7 @@ Public Class pgImageSelector
         For Each btn As VKButton In SelectedButtons
             CallByName(btn.Options, PropertyName, CallType.Set, New Object() {Nothing})
         Next
+        SelectedImage = Nothing
         mEditorService.CloseDropDown()
     End Sub
 End Class

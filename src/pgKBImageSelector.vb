@@ -23,6 +23,7 @@ Public Class pgKBImageSelector
     End Sub
     Private Sub btnRemove_Click(sender As Object, e As EventArgs) Handles btnRemove.Click
         OwnerTable.BackgroundImage = Nothing
+        SelectedImage = Nothing
         mEditorService.CloseDropDown()
     End Sub
 

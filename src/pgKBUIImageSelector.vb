@@ -58,10 +58,8 @@ Public Class pgKBUIImageSelector
                     es.DropDownControl(ctl) ' open the dropdown control
 
                     ' SelectedImage was seeded with the current value, so closing with no pick
-                    ' keeps it.
-                    If Not ctl.SelectedImage Is Nothing Then 'if the user selected an image
-                        Return ctl.SelectedImage ' return it here
-                    End If
+                    ' keeps it; after Remove it is Nothing, which Mono's grid then sets.
+                    Return ctl.SelectedImage
                 End Using
             End If
         End If

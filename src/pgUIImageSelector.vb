@@ -65,10 +65,8 @@ Public Class pgUIImageSelector
                     es.DropDownControl(ctl) ' open the dropdown control
 
                     ' SelectedImage starts as the current value, so closing without a pick returns
-                    ' that value.
-                    If Not ctl.SelectedImage Is Nothing Then 'if the user selected an image
-                        Return ctl.SelectedImage ' return it here
-                    End If
+                    ' that value; after Remove it is Nothing, which Mono's grid then sets.
+                    Return ctl.SelectedImage
                 End Using
             End If
         End If
