@@ -10,12 +10,14 @@ Public Class KeyOptions
     Private Const mstrAmpersand As String = "&"
     Private Const mstrLayout As String = "Layout"
     Private Const mstrBorder As String = "Border"
-    Private Const mstrKeyColor As String = "Color"
-    Private Const mstrImage As String = "Image"
-    Private Const mstrIcon As String = "Icon"
-    Private Const mstrTextCategory As String = "Text"
+    ' No category may share a property's shown name: Mono's property grid then files the category
+    ' under that property and its rows cannot be reached.
+    Private Const mstrKeyColor As String = "Colors"
+    Private Const mstrImage As String = "Images"
+    Private Const mstrIcon As String = "Icons"
+    Private Const mstrTextCategory As String = "Texts"
     Private Const mstrKeyStroke As String = "Stroke"
-    Private Const mstrKeyToolTip As String = "ToolTip"
+    Private Const mstrKeyToolTip As String = "Tool Tips"
     Private mOwner As VKButton
     Public Saved As Boolean
 

@@ -125,6 +125,11 @@ Public Class EditorTests
                    Dim e = OpenEditor(f)
                    Dim esc = At(e, 0, 0)
                    Assert.Same(esc.Options, e.PropertyGridKey.SelectedObject)
+                   Dim root As GridItem = e.PropertyGridKey.SelectedGridItem
+                   While root.Parent IsNot Nothing
+                       root = root.Parent
+                   End While
+                   Assert.Equal(35, root.GridItems.Cast(Of GridItem).Sum(Function(c) c.GridItems.Count))
                    Dim o = esc.Options
                    Call New GridContext(o, "Image").Edit(Sub(c) Ui.Raise(c.Controls.OfType(Of PictureBox).First, "Click", EventArgs.Empty))
                    Assert.NotNull(o.Image)
