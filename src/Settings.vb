@@ -262,6 +262,7 @@ Public Class Settings
         ActiveBorder = cIni.ReadKey(mstrSection, _ActiveBorder, "0")
 
         SN = cIni.ReadKey(mstrSection, "SN", String.Empty)
+        RemoteVersionLink = cIni.ReadKey(mstrSection, "RemoteVersionLink", RemoteVersionLink)
     End Sub
 
     ''' <summary>
