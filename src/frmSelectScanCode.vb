@@ -3,34 +3,19 @@
 ''' SelectedItemIndex reopens the list at the last chosen row.
 ''' </summary>
 Public Class frmSelectScanCode
-    Inherits Form
+    Inherits frmSelection
 
-    Friend WithEvents ScanCodeList1 As New ScanCodeList
     Friend WithEvents ModifierEditor1 As New pgModifierEditor
-    Friend WithEvents btnOK As New Button
-    Friend WithEvents btnCancel As New Button
     Public SelectedItemIndex As Integer
 
     Public Sub New()
-        ScanCodeList1.SetBounds(8, 8, 240, 330)
+        ScanCodeList1.CheckBoxes = False
         ScanCodeList1.MultiSelect = True
         ScanCodeList1.HideSelection = False
+        ScanCodeList1.Height = 330
         ModifierEditor1.Location = New Point(8, 344)
-        btnOK.SetBounds(92, 374, 75, 24)
-        btnOK.Text = "OK"
-        btnCancel.SetBounds(173, 374, 75, 24)
-        btnCancel.Text = "Cancel"
-        btnCancel.DialogResult = DialogResult.Cancel
-        Controls.AddRange(New Control() {ScanCodeList1, ModifierEditor1, btnOK, btnCancel})
-        AcceptButton = btnOK
-        CancelButton = btnCancel
-        FormBorderStyle = FormBorderStyle.FixedDialog
-        MaximizeBox = False
-        MinimizeBox = False
-        StartPosition = FormStartPosition.CenterParent
-        ClientSize = New Size(256, 406)
+        Controls.Add(ModifierEditor1)
         Text = "Add Keys"
-        ScanCodeList1.FillListView()
     End Sub
 
     ''' <summary>
