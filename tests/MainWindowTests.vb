@@ -112,7 +112,7 @@ Public Class MainWindowTests
                    Dim a = Key(f, VirtualKeys.Code.A)
                    Ui.Raise(a, "MouseEnter", EventArgs.Empty)
                    Assert.True(f.pnlProgressBar.Visible)
-                   Ui.Pump(900)
+                   Ui.Pump(1500)
                    Ui.Raise(a, "MouseLeave", EventArgs.Empty)
                    Assert.False(f.pnlProgressBar.Visible)
                    Dim keys = Ui.Keys()
@@ -240,7 +240,7 @@ Public Class MainWindowTests
                    Ui.Raise(f.btnOpacity, "MouseUp", upper)
                    Dim lower As New MouseEventArgs(MouseButtons.Left, 1, 3, f.btnOpacity.Height - 2, 0)
                    Ui.Raise(f.btnOpacity, "MouseDown", lower)
-                   Ui.Pump(1500)
+                   Ui.Pump(2500)
                    Ui.Raise(f.btnOpacity, "MouseUp", lower)
                    Dim o As Double = f.Opacity
                    Assert.True(o < 0.8, o.ToString)

@@ -79,8 +79,7 @@ Friend Module Ui
 
     Public Sub CloseMain()
         For Each other As Form In Application.OpenForms.Cast(Of Form).ToArray()
-            If TypeOf other Is vkb.frmKeyboardEditor Then CType(other, vkb.frmKeyboardEditor).mDocumentTrack.Changed = False
-            If TypeOf other IsNot vkb.frmMain Then other.Close()
+            If TypeOf other IsNot vkb.frmMain Then other.Dispose()
         Next
         Dim f As vkb.frmMain = Global.vkb.My.MyProject.Forms.m_frmMain
         If f IsNot Nothing Then
