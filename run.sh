@@ -7,6 +7,7 @@ cd "$(dirname "$0")"
 dotnet build src -nologo -v q
 # Windows always has the Run key that Options > Start with Windows writes to; a fresh Mono has not.
 mkdir -p ~/.mono/registry/CurrentUser/software/microsoft/windows/currentversion/run
+export ALSA_CONFIG_PATH="$PWD/stubs/alsa/asound.conf"
 cd src/bin/net48
 export MONO_IOMAP=all
 if [[ -n "${DISPLAY:-}" ]]; then exec mono vkb.exe; fi

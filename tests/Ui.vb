@@ -17,6 +17,8 @@ Friend Module Ui
 
     Public Sub Run(ByVal body As Action)
         If mThread Is Nothing Then
+            ' The sound card stand-in, as run.sh sets it for the program.
+            Environment.SetEnvironmentVariable("ALSA_CONFIG_PATH", Path.GetFullPath(Path.Combine(Folder, "..", "..", "..", "stubs", "alsa", "asound.conf")))
             mThread = New Thread(AddressOf PumpForever) With {.IsBackground = True}
             mThread.SetApartmentState(ApartmentState.STA)
             mThread.Start()
