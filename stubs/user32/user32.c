@@ -3,12 +3,13 @@
  * program: it plays the host operating system. Mono finds it as libuser32.so beside vkb.exe.
  * It exports the functions that the DllImports of KeyCodeTranslator, NativeMethods and Keyboard
  * name. Key events sent with SendInput are written one a line to the file named by the
- * environment variable USER32_STANDIN_LOG, or to standard error when that is unset.
+ * environment variable USER32_STANDIN_LOG, or to standard error when that is unset. As on
+ * Windows, each key-down of Caps Lock, Num Lock or Scroll Lock flips its toggle state, which
+ * GetKeyState reports; Num Lock starts on.
  */
 #include <stdint.h>
 #include <stdio.h>
 #include <stdlib.h>
-#include <string.h>
 
 #define INPUT_KEYBOARD 1
 #define KEYEVENTF_KEYUP 2
@@ -29,12 +30,14 @@ typedef struct {
 } INPUT_HEAD;
 
 static void *foreground = 0;
+/* Toggle states by virtual key: Caps Lock (20), Num Lock (144), Scroll Lock (145). */
+static uint8_t toggled[256] = {[144] = 1};
 
 int SetForegroundWindow(void *hwnd) { foreground = hwnd; return 1; }
 void *GetForegroundWindow(void) { return foreground; }
 void *GetKeyboardLayout(uint32_t thread) { (void)thread; return US_LAYOUT; }
 uint32_t GetWindowThreadProcessId(void *hwnd, uint32_t *pid) { (void)hwnd; if (pid) *pid = 0; return 0; }
-int GetKeyboardState(uint8_t *state) { memset(state, 0, 256); return 1; }
+short GetKeyState(int vk) { return (short)(vk >= 0 && vk < 256 ? toggled[vk] : 0); }
 int MoveWindow(void *hwnd, int x, int y, int w, int h, int repaint) { (void)hwnd; (void)x; (void)y; (void)w; (void)h; (void)repaint; return 1; }
 int ReleaseCapture(void) { return 1; }
 intptr_t SendMessage(void *hwnd, int msg, intptr_t wparam, intptr_t lparam) { (void)hwnd; (void)msg; (void)wparam; (void)lparam; return 0; }
@@ -85,8 +88,11 @@ unsigned SendInput(unsigned count, const uint8_t *inputs, int size)
             if (c < 0x80) fprintf(log, "char %c %s\n", (int)c, dir);
             else if (c < 0x800) fprintf(log, "char %c%c %s\n", 0xC0 | (c >> 6), 0x80 | (c & 0x3F), dir);
             else fprintf(log, "char %c%c%c %s\n", 0xE0 | (c >> 12), 0x80 | ((c >> 6) & 0x3F), 0x80 | (c & 0x3F), dir);
-        } else
+        } else {
             fprintf(log, "key %u %s\n", in->ki.wVk, dir);
+            if (!(in->ki.dwFlags & KEYEVENTF_KEYUP) && (in->ki.wVk == 20 || in->ki.wVk == 144 || in->ki.wVk == 145))
+                toggled[in->ki.wVk] ^= 1;
+        }
     }
     if (log != stderr) fclose(log); else fflush(log);
     return count;
