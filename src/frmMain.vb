@@ -472,6 +472,7 @@ Partial Public Class frmMain
             tblKeyboard.Read(strFile, VKButton.Mode.NormalButton)
             mnuKBLoadDefault.Checked = False
             mnuKBLoad3DGlass.Checked = False
+            mnuKBLoadWin7.Checked = False
         End If
 
         ' Looked up again because reading a layout replaces the buttons.
@@ -572,7 +573,7 @@ Partial Public Class frmMain
     Private Sub frmMain_FormClosed(ByVal sender As Object, ByVal e As System.Windows.Forms.FormClosedEventArgs) Handles MyBase.FormClosed
         ModifiersUp()
         gSettings.SaveFormRectangle(Me)
-        gSettings.KeyboardPanelWidth = spKeyboard.SplitterDistance
+        gSettings.KeyboardPanelWidth = If(gSettings.AutoCompleteSide = "0", spKeyboard.SplitterDistance, spKeyboard.Width - spKeyboard.SplitterDistance)
         gSettings.HotkeyBarPanelHeight = spMainSplitter.SplitterDistance
         gSettings.Save()
     End Sub
@@ -828,6 +829,8 @@ Partial Public Class frmMain
 
 
         Me.ResumeLayout()
+        ' The Resize that the width change ran found the panel still collapsed.
+        AdjustDictionayList()
     End Sub
 
     Private Sub mnuMMMoreControlsVisible_Click(ByVal sender As Object, ByVal e As EventArgs) Handles mnuMMMoreControlsVisible.Click
@@ -1458,6 +1461,10 @@ Partial Public Class frmMain
                 Dim i As Integer = mstrMostUsedWords(c).LastIndexOf("|"c)
                 ' The count after the last "|" goes up by one, so "help|7" becomes "help|8".
                 mstrMostUsedWords(c) = t & "|" & (CInt(mstrMostUsedWords(c).Substring(i + 1)) + 1)
+                ' The history row's Tag follows the count, as Delete searches for word and Tag.
+                For Each itm As ListViewItem In lvMostUsed.Items
+                    If itm.Text = t Then itm.Tag = mstrMostUsedWords(c).Substring(t.Length)
+                Next
                 File.WriteAllLines(mstrMostUsedWordsFile, mstrMostUsedWords, Encoding.UTF8)
             Else
                 MessageBox.Show(Me, GetText(2901) & vbNewLine, gstrApplicationTitle, MessageBoxButtons.OK, MessageBoxIcon.Warning)
@@ -1611,10 +1618,11 @@ Partial Public Class frmMain
         If MessageBox.Show(Me, strWord, gstrApplicationTitle, MessageBoxButtons.YesNo, MessageBoxIcon.Question) = Windows.Forms.DialogResult.Yes Then
             If mblnAllWordsFocused Then
                 Dim i As Integer = Array.BinarySearch(Of String)(mstrDictionary, t)
-                ' The entry is blanked rather than removed, and blanks are skipped when the file
-                ' is written.
+                ' The entry is blanked rather than removed, and re-sorted to the front so binary
+                ' searches stay valid; blanks are skipped when the file is written.
                 mstrDictionary(i) = String.Empty
                 lvAllWords.Items.RemoveAt(lvAllWords.SelectedIndices(0))
+                Array.Sort(Of String)(mstrDictionary)
                 Dim sb As New StringBuilder
                 For j As Integer = 0 To mstrDictionary.Length - 1
                     If mstrDictionary(j) <> String.Empty Then sb.AppendLine(mstrDictionary(j))
@@ -1669,6 +1677,7 @@ Partial Public Class frmMain
         If mnuDictionaryMainList.Checked = False AndAlso mnuDictionaryHistoryList.Checked = False Then
             mnuDictionaryHistoryList.Checked = True
             lvMostUsed.Visible = True
+            gSettings.AutoCompleteHistoryListVisible = "1"
         End If
 
         If mnuDictionaryMainList.Checked Then gSettings.AutoCompleteMainListVisible = "1" Else gSettings.AutoCompleteMainListVisible = "0"
@@ -1684,6 +1693,7 @@ Partial Public Class frmMain
         If mnuDictionaryMainList.Checked = False AndAlso mnuDictionaryHistoryList.Checked = False Then
             mnuDictionaryMainList.Checked = True
             lvAllWords.Visible = True
+            gSettings.AutoCompleteMainListVisible = "1"
         End If
 
         If mnuDictionaryHistoryList.Checked Then gSettings.AutoCompleteHistoryListVisible = "1" Else gSettings.AutoCompleteHistoryListVisible = "0"

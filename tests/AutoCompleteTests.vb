@@ -47,6 +47,10 @@ Public Class AutoCompleteTests
                    f.lvMostUsed.Items(0).Selected = True
                    Ui.Raise(f.lvMostUsed, "DoubleClick", EventArgs.Empty)
                    Assert.Contains("hello|2", File.ReadAllLines(Path.Combine(DataFolder, "History.txt")))
+                   Ui.Raise(f.lvMostUsed, "MouseDown", New MouseEventArgs(MouseButtons.Left, 1, 2, 2, 0))
+                   Ui.AnswerMessage(DialogResult.Yes)
+                   f.mnuDictionaryDelete.PerformClick()
+                   Assert.Empty(File.ReadAllLines(Path.Combine(DataFolder, "History.txt")))
                End Sub)
     End Sub
 
@@ -97,6 +101,10 @@ Public Class AutoCompleteTests
                    f.mnuDictionaryDelete.PerformClick()
                    Assert.Equal({"hello", "helper"}, Words(f.lvAllWords))
                    Assert.DoesNotContain("help", File.ReadAllLines(Path.Combine(DataFolder, "Dictionary.txt")))
+                   f.lvAllWords.Items(0).Selected = True
+                   Ui.AnswerMessage(DialogResult.Yes)
+                   f.mnuDictionaryDelete.PerformClick()
+                   Assert.Equal({"helper"}, Words(f.lvAllWords))
                    Ui.Raise(f.lvMostUsed, "MouseDown", New MouseEventArgs(MouseButtons.Left, 1, 2, 2, 0))
                    f.lvMostUsed.Items(0).Selected = True
                    Ui.AnswerMessage(DialogResult.Yes)
@@ -127,15 +135,18 @@ Public Class AutoCompleteTests
                    Ui.Raise(f.lblTypedLetters, "Click", EventArgs.Empty)
                    Assert.Equal("", f.lblTypedLetters.Text)
                    Assert.Empty(f.lvAllWords.Items)
+                   Dim kbWidth As Integer = f.tblKeyboard.Width
                    f.Close()
                    Dim ini As String = File.ReadAllText(Ui.IniFile)
                    Assert.Contains("AutoCompleteSide=1", ini)
                    Assert.Contains("AutoCompleteOrientation=1", ini)
                    Assert.Contains("AutoCompleteHistoryListVisible=0", ini)
+                   Assert.Contains("AutoCompleteMainListVisible=1", ini)
                    f = Ui.StartMain()
                    Assert.True(f.mnuDictionaryAlignToRight.Checked)
                    Assert.True(f.mnuDictionaryVertical.Checked)
                    Assert.False(f.lvMostUsed.Visible)
+                   Assert.Equal(kbWidth, f.tblKeyboard.Width)
                End Sub)
     End Sub
 

@@ -199,6 +199,7 @@ Public Class MainWindowTests
                    Assert.True(f.Width < w)
                    f.mnuMMAutoCompleteVisible.PerformClick()
                    Assert.Equal(w, f.Width)
+                   Assert.True(f.lvMostUsed.Top > f.lvAllWords.Bottom)
                    f.mnuMMMoreControlsVisible.PerformClick()
                    Assert.False(f.btnOpacity.Visible)
                    Dim n As Integer = f.tblKeyboard.Controls.Count
@@ -225,6 +226,7 @@ Public Class MainWindowTests
                    Assert.True(f.mnuKBLoadWin7.Checked And Not f.mnuKBLoad3DGlass.Checked)
                    Assert.NotEqual(back3D, Key(f, VirtualKeys.Code.A).Options.BackColor)
                    f.ReadKeyboard(kbl, True)
+                   Assert.False(f.mnuKBLoadWin7.Checked)
                    Assert.Equal(8, f.tblKeyboard.Controls.Count)
                    Assert.Equal(kbl, vkb.Common.gSettings.KeyboardFile)
                    f.ReadKeyboard(Path.Combine(Ui.Folder, "missing.kbl"), True)
