@@ -11,4 +11,4 @@ export ALSA_CONFIG_PATH="$PWD/stubs/alsa/asound.conf"
 cd src/bin/net48
 export MONO_IOMAP=all
 if [[ -n "${DISPLAY:-}" ]]; then exec mono vkb.exe; fi
-exec xvfb-run -a -s "${1:--screen 0 1280x800x24}" mono vkb.exe
+exec xvfb-run -a -s "${1:--screen 0 1920x1080x24}" mono vkb.exe

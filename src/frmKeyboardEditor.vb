@@ -487,12 +487,16 @@ Public Class frmKeyboardEditor
         Me.tblEditorTable.Options.Image = Nothing
         Me.tblEditorTable.Options.ImageLayout = ImageLayout.Stretch
         Me.tblEditorTable.Options.Padding = New MyMargin(1)
+        Me.tblEditorTable.Options.Font = Me.Font
+        Me.tblEditorTable.Options.AutoCompleteBackColor = System.Drawing.SystemColors.Window
+        Me.tblEditorTable.Options.AutoCompleteForeColor = System.Drawing.SystemColors.WindowText
         Me.tblEditorTable.CellBorderStyle = System.Windows.Forms.TableLayoutPanelCellBorderStyle.Single
         GridLinesToolStripMenuItem.Checked = True
         ' The cells are sized a second time after the border style changes, since borders change
         ' the space the cells can take.
         Me.tblEditorTable.MakeAllCellsEqualSize()
         Me.tblEditorTable.Show()
+        SetInitialSize()
 
         Me.mDocumentTrack.FileName = String.Empty
         Me.SetMeTitle()

@@ -864,8 +864,9 @@ Partial Public Class frmMain
 
     Private Sub mnuKBNewKeyboard_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles mnuKBNewKeyboard.Click
         frmKeyboardEditor.InitForm(String.Empty, VKButton.Mode.EditingNormalButton)
-        frmKeyboardEditor.CreateNewFile(44, 6)
+        ' Shown first, as the new layout takes the editor area as shown for its initial size.
         frmKeyboardEditor.Show()
+        frmKeyboardEditor.CreateNewFile(44, 6)
     End Sub
 
     Private Sub mnuKBOpenKeyboard_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles mnuKBOpenKeyboard.Click
@@ -896,8 +897,9 @@ Partial Public Class frmMain
 
     Private Sub mnuHKNewHotkeyBar_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles mnuHKNewHotkeyBar.Click
         frmKeyboardEditor.InitForm(String.Empty, VKButton.Mode.EditingHotkeyButton)
-        frmKeyboardEditor.CreateNewFile(50, 1)
+        ' Shown first, as the new layout takes the editor area as shown for its initial size.
         frmKeyboardEditor.Show()
+        frmKeyboardEditor.CreateNewFile(50, 1)
     End Sub
 
     Private Sub mnuHKOpenHotkeyBar_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles mnuHKOpenHotkeyBar.Click

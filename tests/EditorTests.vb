@@ -247,7 +247,9 @@ Public Class EditorTests
                    esc.Options.IconAlign = ContentAlignment.BottomRight
                    Dim wave As Byte() = File.ReadAllBytes(Path.Combine(Ui.Folder, "..", "..", "..", "src", "Resources", "silent.wav"))
                    esc.Options.Sound = New SoundB64(Convert.ToBase64String(wave), -1)
-                   esc.Options.Text = "Quit"
+                   esc.Options.Text = "R&D <Quit>"
+                   esc.Options.ToolTip = "Tom & Jerry"
+                   e.tblEditorTable.Options.About = "<About> & more"
                    Ui.Click(At(e, 5, 0))
                    e.tbDelete.PerformClick()
                    Dim n As Integer = e.tblEditorTable.Controls.Count
@@ -261,7 +263,9 @@ Public Class EditorTests
                        t.Read(kbl, VKButton.Mode.HotkeyButton)
                        Assert.Equal(n, t.Controls.Count)
                        Dim quit = CType(t.GetControlFromPosition(0, 0), VKButton)
-                       Assert.Equal("Quit", quit.Options.Text)
+                       Assert.Equal("R&D <Quit>", quit.Options.Text)
+                       Assert.Equal("Tom & Jerry", quit.Options.ToolTip)
+                       Assert.Equal("<About> & more", t.Options.About)
                        Assert.Equal(New Size(4, 4), quit.Options.Image.Size)
                        Assert.Equal(New Size(3, 3), quit.Options.Icon.Size)
                        Assert.Equal(ContentAlignment.BottomRight, quit.Options.IconAlign)
@@ -277,6 +281,33 @@ Public Class EditorTests
                    Assert.True(f.Visible)
                    Assert.Equal(n - 1, f.tblKeyboard.Controls.Count)
                    Assert.Equal(kbl, vkb.Common.gSettings.KeyboardFile)
+               End Sub)
+    End Sub
+
+    <Fact>
+    Public Sub NewLayoutWithOneKeyIsSavedAndOpensAtTheEditorsSize()
+        Ui.Run(Sub()
+                   Dim f = Ui.StartMain(Ui.Ini())
+                   f.mnuKBNewKeyboard.PerformClick()
+                   Dim e = Editor()
+                   Dim kbl As String = Path.Combine(Ui.Folder, "new.kbl")
+                   File.Delete(kbl)
+                   Ui.WhenShown("frmSelectScanCode", Sub(d)
+                                                         CType(d, frmSelectScanCode).ScanCodeList1.Items.Cast(Of ListViewItem).First(Function(i) i.Text = "A").Selected = True
+                                                         CType(d, frmSelectScanCode).btnOK.PerformClick()
+                                                     End Sub)
+                   e.tbNewButton.PerformClick()
+                   e.mDocumentTrack.FileName = kbl
+                   e.SaveToolStripMenuItem.PerformClick()
+                   Dim area As New Size(e.spMain.Panel1.Width, e.spKeyboard.Panel1.Height)
+                   e.Close()
+                   Assert.True(f.Visible)
+                   Assert.Equal(area, f.tblKeyboard.Options.InitialSize)
+                   Assert.True(f.Height > area.Height, f.Size.ToString)
+                   Ui.Click(f.tblKeyboard.GetButton(VirtualKeys.Code.A))
+                   Assert.Equal({"key 65 down", "key 65 up"}, Ui.Keys())
+                   f.mnuKBEditKeyboard.PerformClick()
+                   Assert.Equal(1, Editor().tblEditorTable.Controls.Count)
                End Sub)
     End Sub
 End Class
