@@ -174,6 +174,8 @@ Public Class MainWindowTests
                    Assert.True(f.Visible)
                    press(VKButton.SpecialActionCode.Exit)
                    Assert.True(f.IsDisposed)
+                   ' The process would end here; its timers must not tick on into the next test.
+                   Ui.CloseMain()
                    Assert.Empty(Ui.Keys())
                End Sub)
     End Sub
