@@ -98,10 +98,12 @@ Public Class pgUIBorderColor
 
         ' Lines are inset 2 pixels from the left and top edges and 4 from the right and bottom,
         ' drawn in Left, Top, Right, Bottom order.
-        e.Graphics.DrawLine(New Pen(bw.Left), New Point(e.Bounds.Left + 2, e.Bounds.Top + 2), New Point(e.Bounds.Left + 2, e.Bounds.Bottom - 4))
-        e.Graphics.DrawLine(New Pen(bw.Top), New Point(e.Bounds.Left + 2, e.Bounds.Top + 2), New Point(e.Bounds.Right - 4, e.Bounds.Top + 2))
-        e.Graphics.DrawLine(New Pen(bw.Right), New Point(e.Bounds.Right - 4, e.Bounds.Top + 2), New Point(e.Bounds.Right - 4, e.Bounds.Bottom - 4))
-        e.Graphics.DrawLine(New Pen(bw.Bottom), New Point(e.Bounds.Right - 4, e.Bounds.Bottom - 4), New Point(e.Bounds.Left + 2, e.Bounds.Bottom - 4))
+        Using penLeft As New Pen(bw.Left), penTop As New Pen(bw.Top), penRight As New Pen(bw.Right), penBottom As New Pen(bw.Bottom)
+            e.Graphics.DrawLine(penLeft, New Point(e.Bounds.Left + 2, e.Bounds.Top + 2), New Point(e.Bounds.Left + 2, e.Bounds.Bottom - 4))
+            e.Graphics.DrawLine(penTop, New Point(e.Bounds.Left + 2, e.Bounds.Top + 2), New Point(e.Bounds.Right - 4, e.Bounds.Top + 2))
+            e.Graphics.DrawLine(penRight, New Point(e.Bounds.Right - 4, e.Bounds.Top + 2), New Point(e.Bounds.Right - 4, e.Bounds.Bottom - 4))
+            e.Graphics.DrawLine(penBottom, New Point(e.Bounds.Right - 4, e.Bounds.Bottom - 4), New Point(e.Bounds.Left + 2, e.Bounds.Bottom - 4))
+        End Using
     End Sub
 
     Public Overrides Function GetPaintValueSupported(context As ITypeDescriptorContext) As Boolean

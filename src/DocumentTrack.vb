@@ -68,25 +68,27 @@ Public Class DocumentTrack
     ''' extension.
     ''' </summary>
     Function ShowSaveFileDialog() As DialogResult
-        Dim dlg As New SaveFileDialog
-        dlg.Filter = SaveFilter
-        dlg.DefaultExt = SaveDefaultExt
-        If dlg.ShowDialog() = DialogResult.Cancel Then
-            Return DialogResult.Cancel
-        End If
-        FileName = dlg.FileName
-        Return DialogResult.OK
+        Using dlg As New SaveFileDialog
+            dlg.Filter = SaveFilter
+            dlg.DefaultExt = SaveDefaultExt
+            If dlg.ShowDialog() = DialogResult.Cancel Then
+                Return DialogResult.Cancel
+            End If
+            FileName = dlg.FileName
+            Return DialogResult.OK
+        End Using
     End Function
 
     Function ShowOpenFileDialog() As DialogResult
-        Dim dlg As New OpenFileDialog
-        dlg.Filter = SaveFilter
-        dlg.DefaultExt = SaveDefaultExt
-        If dlg.ShowDialog() = DialogResult.Cancel Then
-            Return DialogResult.Cancel
-        End If
-        FileName = dlg.FileName
-        Return DialogResult.OK
+        Using dlg As New OpenFileDialog
+            dlg.Filter = OpenFilter
+            dlg.DefaultExt = SaveDefaultExt
+            If dlg.ShowDialog() = DialogResult.Cancel Then
+                Return DialogResult.Cancel
+            End If
+            FileName = dlg.FileName
+            Return DialogResult.OK
+        End Using
     End Function
 
 End Class

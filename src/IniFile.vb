@@ -29,7 +29,7 @@ Public Class IniFile
     ''' changing it after Read changes how commented keys are written.
     ''' </summary>
     Private mstrCommentString As String = mstrSemiColon
-    Private meFileEncoding As System.Text.Encoding
+    Private meFileEncoding As System.Text.Encoding = System.Text.Encoding.UTF8
 #End Region
 
     Friend Property CommentString() As String
@@ -112,7 +112,7 @@ Public Class IniFile
         Dim intEqualSignIndex As Integer
         Dim strLines() As String
 
-        ' Only Read sets this, so Save and SaveAs write with the encoding of the last Read.
+        ' Save and SaveAs write with the encoding of the last Read, or UTF-8 before any Read.
         meFileEncoding = eFileEncoding
 
         Try
@@ -172,7 +172,7 @@ Public Class IniFile
                                 CurrentSection.AddKey(strLine, String.Empty).Type = Key.Types.CommentedLine
                             ElseIf strLine.StartsWith(mstrCommentString) Then
                                 'there is an equal sign. find out if this is a commented out key
-                                CurrentSection.AddKey(strLine.Substring(mstrCommentString.Length, intEqualSignIndex - 1).Trim(), strLine.Substring(intEqualSignIndex + 1).Trim()).Type = Key.Types.CommentedKey
+                                CurrentSection.AddKey(strLine.Substring(mstrCommentString.Length, intEqualSignIndex - mstrCommentString.Length).Trim(), strLine.Substring(intEqualSignIndex + 1).Trim()).Type = Key.Types.CommentedKey
                             ElseIf strLine.StartsWith(mstrEqualSign) Then
                                 ' A line starting with '=' has no name, so it is kept verbatim
                                 ' as a comment line.
@@ -456,10 +456,12 @@ Public Class IniFile
 #Region " Private Methods "
     ''' <summary>
     ''' Strips one matching pair only. For example, ""a"" becomes "a", and """a""" becomes
-    ''' ""a"".
+    ''' ""a"". A lone quote is no pair and stays.
     ''' </summary>
     Private Function RemoveQuotations(ByVal strValue As String) As String
-        If strValue.StartsWith(mstrQuotationMark) AndAlso strValue.EndsWith(mstrQuotationMark) Then
+        If strValue.Length < 2 Then
+            Return strValue
+        ElseIf strValue.StartsWith(mstrQuotationMark) AndAlso strValue.EndsWith(mstrQuotationMark) Then
             Return strValue.Substring(1, strValue.Length - 2)
         ElseIf strValue.StartsWith(mstrApostrophe) AndAlso strValue.EndsWith(mstrApostrophe) Then
             Return strValue.Substring(1, strValue.Length - 2)
@@ -471,10 +473,10 @@ Public Class IniFile
     ''' <summary>
     ''' Counterpart of RemoveQuotations. " x" becomes "" x"", so trimming on save and read
     ''' leaves the space inside the quotes. ""a"" becomes """a""", so ReadKey returns ""a"" with
-    ''' its quotes.
+    ''' its quotes, and 'a' becomes ""'a'"" for the same reason.
     ''' </summary>
     Private Function AddQuotations(ByVal strValue As String) As String
-        If strValue.StartsWith(mstrQuotationMark) AndAlso strValue.EndsWith(mstrQuotationMark) Then
+        If (strValue.StartsWith(mstrQuotationMark) AndAlso strValue.EndsWith(mstrQuotationMark)) OrElse (strValue.StartsWith(mstrApostrophe) AndAlso strValue.EndsWith(mstrApostrophe)) Then
             Return mstrQuotationMark & strValue & mstrQuotationMark
         ElseIf strValue.StartsWith(mstrSpace) OrElse strValue.EndsWith(mstrSpace) Then
             Return mstrQuotationMark & strValue & mstrQuotationMark

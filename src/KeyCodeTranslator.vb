@@ -77,10 +77,10 @@ Public Class KeyCodeTranslator
 		Dim stbKey As New System.Text.StringBuilder(8)
 		Dim intResult As Integer = KeyCodeTranslator.ToUnicodeEx(intKeyCode, intKeyCode, bytKeyState, stbKey, stbKey.Capacity, 0, ptrLayoutId)
 
-		' Zero means the key has no character in this layout, so the key code itself is returned,
-		' e.g. 0x41 gives "A". A negative result (dead key) leaves the empty string.
+		' Zero means the key has no character in this layout, and a negative result (dead key) has
+		' none to show yet: both leave the empty string.
 		If intResult = 0 Then
-			strKey = ChrW(intKeyCode)
+			strKey = String.Empty
 		ElseIf intResult >= 1 Then
 			strKey = stbKey.ToString()
 		End If

@@ -56,7 +56,7 @@ Public Class KeyOptions
     Private mStrokeOnMiddleClick As KeyStroke
     Private mblnRepeatKeyStrok As Boolean
     Private mSound As SoundB64
-    Private mstrToolTip As String
+    Private mstrToolTip As String = String.Empty
     Private mblnToolTipEnabled As Boolean
     Private mblnToolTipIsBalloon As Boolean
     Private mintToolTipIntialDelay As Integer
@@ -132,9 +132,8 @@ Public Class KeyOptions
                         .SetColumnSpan(mOwner, value.Width)
                     End If
                 End If
-                ' Heights compare with greater-than, so a height equal to the row count is applied
-                ' unchanged. Above it, 6 rows at row 2 give span 4.
-                If value.Height > .RowCount Then
+                ' Rows follow the same rule: 6 rows at row 2 give span 4.
+                If value.Height >= .RowCount Then
                     .SetRowSpan(mOwner, .RowCount - Location.Row)
                 Else
                     If value.Height <= 0 Then
@@ -522,9 +521,9 @@ Public Class KeyOptions
             ' line breaks. A Nothing value throws here.
             value = value.Replace("\n", vbNewLine)
             ' RemoveAll clears every tooltip on this component before reapplying, so an empty text
-            ' leaves the key with none.
+            ' or a disabled tooltip leaves the key with none.
             mOwner.ToolTip1.RemoveAll()
-            If value = String.Empty Then
+            If value = String.Empty OrElse Not mblnToolTipEnabled Then
                 Return
             End If
             ' Set on the button and each child control, since a tooltip only shows over the

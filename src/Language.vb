@@ -256,6 +256,7 @@ Public NotInheritable Class Language
 		If frm.Tag Is Nothing Then frm.Tag = frm.Text
 		If IsNumeric(frm.Tag) Then frm.Text = GetText(CInt(frm.Tag))
 		LocalizeControls(frm)
+		If frm.ContextMenuStrip IsNot Nothing Then LocalizeContextMenu(frm.ContextMenuStrip)
 		LocalizeControlContextMenu(frm)
 		If frm.MainMenuStrip IsNot Nothing Then LocalizeMenuStrip(frm.MainMenuStrip)
 	End Sub
@@ -315,7 +316,9 @@ Public NotInheritable Class Language
 	Private Shared Function RemoveQuotations(ByVal strValue As String) As String
 		' Only a matching pair of double or single quotes is removed; mixed quotes are left in the
 		' text.
-		If strValue.StartsWith(ControlChars.Quote) = True AndAlso strValue.EndsWith(ControlChars.Quote) = True Then
+		If strValue.Length < 2 Then
+			Return strValue
+		ElseIf strValue.StartsWith(ControlChars.Quote) = True AndAlso strValue.EndsWith(ControlChars.Quote) = True Then
 			Return strValue.Substring(1, strValue.Length - 2)
 		ElseIf strValue.StartsWith("'") = True AndAlso strValue.EndsWith("'") = True Then
 			Return strValue.Substring(1, strValue.Length - 2)
@@ -343,7 +346,7 @@ Public NotInheritable Class Language
 		For Each mnu As ToolStripMenuItem In cMenuStrip.Items
 			If mnu.Tag Is Nothing Then mnu.Tag = mnu.Text
 
-			mnu.Text = GetText(CInt(mnu.Tag))
+			If IsNumeric(mnu.Tag) Then mnu.Text = GetText(CInt(mnu.Tag))
 
 			For Each tmpDropDown In mnu.DropDownItems
 				If TypeOf (tmpDropDown) Is ToolStripDropDownItem Then
@@ -360,6 +363,9 @@ Public NotInheritable Class Language
 					End If
 
 					tmp.Text = GetText(CInt(tmp.Tag))
+					For Each tmpSubItem In tmp.DropDownItems
+						LocalizeSubMenu(tmpSubItem)
+					Next
 				End If
 			Next
 		Next

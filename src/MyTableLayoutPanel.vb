@@ -188,8 +188,7 @@ Public Class MyTableLayoutPanel
                 ' match the one in HideNumpadKeys.
                 If objVKB.Options.Type = VKButton.KeyType.Numpad Then
                     mNumpadKeysInfo.Add(xChild)
-                End If
-                If objVKB.Options.StrokeOnLeftClick.ScanCode = 144 Then
+                ElseIf objVKB.Options.StrokeOnLeftClick.ScanCode = 144 Then
                     mNumpadKeysInfo.Add(xChild)
                 End If
             Next
@@ -398,7 +397,10 @@ Public Class MyTableLayoutPanel
         Me.Visible = True
     End Sub
 
-    Public Overloads Sub Save(ByVal strFile As String)
+    ''' <summary>
+    ''' Returns False when the file could not be written, after the error has been shown.
+    ''' </summary>
+    Public Overloads Function Save(ByVal strFile As String) As Boolean
         Try
             Dim strText As New StringBuilder()
             Dim objButton As VKButton
@@ -462,17 +464,21 @@ Public Class MyTableLayoutPanel
 
             ' Read opens these bytes with Zip.UnZip.
             File.WriteAllBytes(strFile, Zip.af(strText.ToString))
+            Return True
+        Catch ex As Exception
+            Common.DebugMessage(ex)
+            Return False
+        Finally
             mstrEncodedImages.Clear()
             mstrEncodedSounds.Clear()
 
-            ' Reset the Saved flags so the next Save writes every key again.
+            ' Reset the Saved flags so the next Save writes every key again, also after a failed
+            ' write.
             For Each objVKB As VKButton In Controls
                 objVKB.Options.Saved = False
             Next
-        Catch ex As Exception
-            Common.DebugMessage(ex)
         End Try
-    End Sub
+    End Function
 
     Private Function BuildProperty(ByVal btn As VKButton) As String
         Dim strText As New StringBuilder

@@ -64,7 +64,7 @@ Public Structure SoundB64
     Public Overrides Function ToString() As String
         If Index = 0 Then
             Return "None"
-        ElseIf Index = -1 Then
+        ElseIf Index < 0 Then
             Return "Wave File"
         Else
             Return "Sound " & Index

@@ -114,7 +114,8 @@ Public Class VKButton
     Private Sub VKButton_DragDrop(sender As Object, e As System.Windows.Forms.DragEventArgs) Handles Me.DragDrop, lblNormalText.DragDrop, lblShiftText.DragDrop
         If Me.TypingMode = Mode.EditingNormalButton OrElse TypingMode = Mode.EditingHotkeyButton Then
             Dim btnSender As VKButton = e.Data.GetData(GetType(VKButton))
-            Dim btn As VKButton = sender
+            ' The sender may be one of the key's labels; the drop target is this key.
+            Dim btn As VKButton = Me
             Dim MyTable As MyTableLayoutPanel = btnSender.Parent
             MyTable.SwapButton(btnSender, btn)
             frmKeyboardEditor.SetSaveButtonState(True)
@@ -126,8 +127,8 @@ Public Class VKButton
     Private Sub VKButton_DragEnter(sender As Object, e As System.Windows.Forms.DragEventArgs) Handles Me.DragEnter, lblNormalText.DragEnter, lblShiftText.DragEnter
         If Me.TypingMode = Mode.EditingNormalButton OrElse TypingMode = Mode.EditingHotkeyButton Then
             Dim btnSender As VKButton = e.Data.GetData(GetType(VKButton))
-            ' Dropping a key on itself is refused.
-            If sender.Equals(btnSender) Then
+            ' Dropping a key on itself, or anything that is not a key, is refused.
+            If btnSender Is Nothing OrElse Me.Equals(btnSender) Then
                 e.Effect = DragDropEffects.None
             Else
                 e.Effect = DragDropEffects.Move

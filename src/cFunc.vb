@@ -62,17 +62,14 @@ Public Class cFunc
         Dim strReturn As String = String.Empty
         Try
             Dim request As HttpWebRequest
-            Dim response As HttpWebResponse
-            Dim reader As StreamReader
 
             request = DirectCast(HttpWebRequest.Create(strURL), HttpWebRequest)
-            response = DirectCast(request.GetResponse, HttpWebResponse)
-
-            reader = New StreamReader(response.GetResponseStream)
-
-            strReturn = reader.ReadToEnd()
-
-            reader.Close()
+            ' Response and reader are closed on every path, a failed read included.
+            Using response As HttpWebResponse = DirectCast(request.GetResponse, HttpWebResponse)
+                Using reader As New StreamReader(response.GetResponseStream)
+                    strReturn = reader.ReadToEnd()
+                End Using
+            End Using
 
         Catch ex As Exception
             ' Any failure returns "0", so a caller cannot tell a failure from a body that reads

@@ -66,7 +66,9 @@ Public Class frmKeyboardEditor
                             End Select
                         End With
                         ' mSelectedButton is still the key added before this one, so every new key
-                        ' copies the style of the previous one.
+                        ' copies the style of the previous one. With none selected, the first key
+                        ' takes the default style.
+                        If mSelectedButton Is Nothing Then mSelectedButton = CreateKeyWithDefaultOptions()
                         RepeatSelectedKeyStyle(btn)
                         btn.Visible = True
                         btn.AllowDrop = True
@@ -257,7 +259,8 @@ Public Class frmKeyboardEditor
         If ur = DocumentTrack.UserResponse.CancelExit Then
             e.Cancel = True
         ElseIf ur = DocumentTrack.UserResponse.SaveAndExit Then
-            Me.tblEditorTable.Save(Me.mDocumentTrack.FileName)
+            ' A failed save keeps the editor open with the changes.
+            e.Cancel = Not Me.tblEditorTable.Save(Me.mDocumentTrack.FileName)
         ElseIf ur = DocumentTrack.UserResponse.ExitWithoutSaving Then
             ' A plain exit adds 1 and every recorded change adds 2. FormClosed reloads the main
             ' form only when the total is above 1, so after any change it reloads from FileName,
@@ -351,10 +354,9 @@ Public Class frmKeyboardEditor
         SplitContainer2.SplitterDistance = Me.tblEditorTable.Options.InitialSize.Height
         Me.tblEditorTable.ResumeKeyLayout()
 
-        ' The loaded layout must contain at least one key, because the first key is selected
-        ' without a null check.
+        ' The first key is selected; a layout without keys leaves no selection.
         mSelectedButton = Me.tblEditorTable.GetFirstButton
-        mSelectedButton.Selected = True
+        If mSelectedButton IsNot Nothing Then mSelectedButton.Selected = True
         InitPropertyGrid()
     End Sub
 
@@ -443,16 +445,16 @@ Public Class frmKeyboardEditor
     End Sub
 
     Private Sub SaveLayout()
-        Me.tblEditorTable.Save(Me.mDocumentTrack.FileName)
-        Me.SetSaveButtonState(False)
+        If Me.tblEditorTable.Save(Me.mDocumentTrack.FileName) Then Me.SetSaveButtonState(False)
     End Sub
 
     Private Sub NewToolStripMenuItem_Click(sender As Object, e As EventArgs) Handles NewToolStripMenuItem.Click, NewToolStripButton.Click
-        ' A cancel answer leaves the current layout untouched.
+        ' A cancel answer leaves the current layout untouched. A built-in template has no file to
+        ' save to, so its name is cleared and a Save answer asks for one, as on closing.
+        If Me.mDocumentTrack.FileName.StartsWith("<") Then Me.mDocumentTrack.FileName = String.Empty
         Dim ur As DocumentTrack.UserResponse = Me.mDocumentTrack.GetUserResponse()
         If ur = DocumentTrack.UserResponse.SaveAndExit Then
-            Me.tblEditorTable.Save(Me.mDocumentTrack.FileName)
-            CreateNewFile()
+            If Me.tblEditorTable.Save(Me.mDocumentTrack.FileName) Then CreateNewFile()
         ElseIf ur = DocumentTrack.UserResponse.ExitWithoutSaving Then
             CreateNewFile()
         End If
@@ -536,10 +538,10 @@ Public Class frmKeyboardEditor
             Dim rightCells As Integer = GetFreeCellOnRight(btn)
             Dim leftCells As Integer = GetFreeCellOnLeft(btn)
 
-            ' The free-cell counts skip cells held by the dragged key itself and stop at any other
-            ' key. If the run left, right and at the drop cell is shorter than the key, the key
-            ' shrinks to fit and starts leftCells to the left. Example: span 3, leftCells 0,
-            ' rightCells 1 gives span 2 at the drop column.
+            ' The free-cell counts take cells held by the dragged key itself as free and stop at
+            ' any other key. If the run left, right and at the drop cell is shorter than the key,
+            ' the key shrinks to fit and starts leftCells to the left. Example: span 3,
+            ' leftCells 0, rightCells 1 gives span 2 at the drop column.
             If rightCells + leftCells + 1 < cs Then
                 Me.tblEditorTable.SetColumnSpan(btn, rightCells + leftCells + 1)
                 ' This changes the stored drop cell, which stays shifted until the next DragOver.
@@ -548,8 +550,9 @@ Public Class frmKeyboardEditor
             ElseIf cs <= rightCells + 1 Then
                 Me.tblEditorTable.SetCellPosition(btn, mDropCell)
             ElseIf cs <= leftCells + 1 Then
-                ' The key moves back by one column here, whatever its span.
-                mDropCell.Column -= 1
+                ' The key moves back by the columns that do not fit on the right, so it ends at the
+                ' last free cell there.
+                mDropCell.Column -= cs - rightCells - 1
                 Me.tblEditorTable.SetCellPosition(btn, mDropCell)
             Else
                 ' The key fits only across both sides. When it moves right, its start pulls back
@@ -578,6 +581,8 @@ Public Class frmKeyboardEditor
                 If Not c.Equals(b) Then
                     Exit For
                 End If
+                ' A cell the dragged key holds itself is free for it.
+                cnt += 1
             End If
         Next
         Return cnt
@@ -593,6 +598,8 @@ Public Class frmKeyboardEditor
                 If Not c.Equals(b) Then
                     Exit For
                 End If
+                ' A cell the dragged key holds itself is free for it.
+                cnt += 1
             End If
         Next
         Return cnt

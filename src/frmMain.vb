@@ -249,7 +249,7 @@ Partial Public Class frmMain
         For Each btn As VKButton In tblKeyboard.Controls
             If btn.Options.Type = VKButton.KeyType.Letter Then
                 btn.Options.Text = KeyCodeTranslator.GetKeyText(btn.Options.StrokeOnLeftClick.ScanCode, False, mbCapsLock IsNot Nothing AndAlso mbCapsLock.Checked)
-                btn.Options.ShiftText = KeyCodeTranslator.GetKeyText(btn.Options.StrokeOnLeftClick.ScanCode, True, mbCapsLock Is Nothing OrElse mbCapsLock.Checked)
+                btn.Options.ShiftText = KeyCodeTranslator.GetKeyText(btn.Options.StrokeOnLeftClick.ScanCode, True, mbCapsLock IsNot Nothing AndAlso mbCapsLock.Checked)
             End If
         Next
         ShowKeyboardLayout()
@@ -1282,8 +1282,8 @@ Partial Public Class frmMain
 
                 If strNonLatin.Length = 1 Then
                     lblTypedLetters.Text = c
-                    ShowDictionaryList(c, BinarySearchWithPartialMatch(mstrDictionary, mstrTypedLetters))
-                    ShowMostUsedWords(c, BinarySearchWithPartialMatch(mstrMostUsedWords, mstrTypedLetters))
+                    ShowDictionaryList(c, BinarySearchWithPartialMatch(mstrDictionary, c))
+                    ShowMostUsedWords(c, BinarySearchWithPartialMatch(mstrMostUsedWords, c))
                 Else
                     mstrTypedLetters = strNonLatin
                     lblTypedLetters.Text = strNonLatin

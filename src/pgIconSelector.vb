@@ -12,10 +12,10 @@ Public Class pgIconSelector
         ' Shown through the editor service so the dialog is owned by the grid, and only OK loads a
         ' file and closes the drop-down.
         If mEditorService.ShowDialog(f) = DialogResult.OK Then
-            SelectedImage = Image.FromFile(f.SelectedFile)
+            SelectedImage = Image.FromStream(New IO.MemoryStream(IO.File.ReadAllBytes(f.SelectedFile)))
             mEditorService.CloseDropDown()
         End If
-        f.Close()
+        f.Dispose()
     End Sub
 
     Private Sub btnRemove_Click(sender As Object, e As EventArgs) Handles btnRemove.Click
@@ -51,7 +51,7 @@ End Class
 Public Class pgUIIconSelector
     Inherits Drawing.Design.UITypeEditor
     Public Overrides Sub PaintValue(e As Drawing.Design.PaintValueEventArgs)
-        e.Graphics.DrawImage(CType(e.Value, Image), e.Bounds)
+        If e.Value IsNot Nothing Then e.Graphics.DrawImage(CType(e.Value, Image), e.Bounds)
     End Sub
 
     Public Overrides Function GetPaintValueSupported(context As ComponentModel.ITypeDescriptorContext) As Boolean
@@ -73,13 +73,13 @@ Public Class pgUIIconSelector
                     IconSelector.SelectedImage = value
 
                     ' A single selection passes one KeyOptions and a multi-selection passes an
-                    ' array, so every selected button is collected.
+                    ' object array, so every selected button is collected.
                     If TypeOf (context.Instance) Is KeyOptions Then
                         IconSelector.SelectedButtons.Add(DirectCast(context.Instance, KeyOptions).GetOwner)
-                    ElseIf TypeOf (context.Instance) Is KeyOptions() Then
-                        Dim MultiOptions() As KeyOptions = context.Instance
+                    ElseIf TypeOf (context.Instance) Is Object() Then
+                        Dim MultiOptions() As Object = context.Instance
                         For i = 0 To MultiOptions.Length - 1
-                            IconSelector.SelectedButtons.Add(MultiOptions(i).GetOwner)
+                            IconSelector.SelectedButtons.Add(DirectCast(MultiOptions(i), KeyOptions).GetOwner)
                         Next
                     End If
                     ' Blocks until a handler calls CloseDropDown or the drop-down loses focus.

@@ -40,10 +40,10 @@ Public Class pgImageSelector
     Private Sub btnBrowse_Click(sender As Object, e As EventArgs) Handles btnBrowse.Click
         Dim f As New frmDialogLoader
         If mEditorService.ShowDialog(f) = DialogResult.OK Then
-            SelectedImage = Image.FromFile(f.SelectedFile)
+            SelectedImage = Image.FromStream(New IO.MemoryStream(IO.File.ReadAllBytes(f.SelectedFile)))
             mEditorService.CloseDropDown()
         End If
-        f.Close()
+        f.Dispose()
     End Sub
 
     Private Sub btnRemove_Click(sender As Object, e As EventArgs) Handles btnRemove.Click

@@ -16,10 +16,10 @@ Public Class pgKBImageSelector
         ' Showing the dialog through the editor service keeps it owned by the property grid while
         ' the drop-down is open.
         If mEditorService.ShowDialog(file) = DialogResult.OK Then
-            SelectedImage = Image.FromFile(file.SelectedFile)
+            SelectedImage = Image.FromStream(New IO.MemoryStream(IO.File.ReadAllBytes(file.SelectedFile)))
             mEditorService.CloseDropDown()
         End If
-        file.Close()
+        file.Dispose()
     End Sub
     Private Sub btnRemove_Click(sender As Object, e As EventArgs) Handles btnRemove.Click
         OwnerTable.BackgroundImage = Nothing

@@ -14,7 +14,7 @@ Public Class pgKBUIImageSelector
     Inherits UITypeEditor
     Public Overrides Sub PaintValue(ByVal e As PaintValueEventArgs)
         'this only draws the preview images
-        e.Graphics.DrawImage(DirectCast(e.Value, Image), e.Bounds)
+        If e.Value IsNot Nothing Then e.Graphics.DrawImage(DirectCast(e.Value, Image), e.Bounds)
     End Sub
     Public Overrides Function GetPaintValueSupported(ByVal context As System.ComponentModel.ITypeDescriptorContext) As Boolean
         'tell vb that we have a Paint procedure

@@ -41,10 +41,11 @@ Public Class pgLocationEditor
 
         'set maximum values
         If SelectedButtons.Count > 0 Then
-            ' The box limits come only from the first selected key's panel.
+            ' The box limits come only from the first selected key's panel. A span may reach the
+            ' column or row count; a cell index stops one short of it.
             Dim tlp As MyTableLayoutPanel = SelectedButtons.Item(0).Parent
-            updColumn.Maximum = tlp.ColumnCount
-            updRow.Maximum = tlp.RowCount
+            updColumn.Maximum = tlp.ColumnCount - If(SizeEditor, 0, 1)
+            updRow.Maximum = tlp.RowCount - If(SizeEditor, 0, 1)
         End If
     End Sub
 
@@ -116,10 +117,10 @@ Public Class pgLocationEditor
             Else
                 tlp.SwapButton(btn, b)
             End If
-            ' The cell is read back from the panel so the shown value matches whichever branch
-            ' ran.
-            ShowValues(tlp.GetColumn(btn), tlp.GetRow(btn))
         End If
+        ' The cell is read back from the panel so the shown value matches whichever branch ran,
+        ' or the key's own cell when it could not move.
+        ShowValues(tlp.GetColumn(btn), tlp.GetRow(btn))
     End Sub
 
     Private Sub MoveLeft(btn As VKButton)
@@ -170,8 +171,8 @@ Public Class pgLocationEditor
             Else
                 tlp.SwapButton(btn, b)
             End If
-            ShowValues(tlp.GetColumn(btn), tlp.GetRow(btn))
         End If
+        ShowValues(tlp.GetColumn(btn), tlp.GetRow(btn))
     End Sub
 
     ''' <summary>
@@ -270,9 +271,9 @@ Public Class pgLocationEditor
             Next
             If blnCanScaleUp Then
                 tlp.SetRowSpan(btn, tlp.GetRowSpan(btn) + 1)
-                ShowValues(tlp.GetColumnSpan(btn), tlp.GetRowSpan(btn))
             End If
         End If
+        ShowValues(tlp.GetColumnSpan(btn), tlp.GetRowSpan(btn))
     End Sub
 
     Private Sub DecreaseRowSpan(btn As VKButton)
@@ -300,9 +301,9 @@ Public Class pgLocationEditor
             Next
             If blnCanScaleUp Then
                 tlp.SetColumnSpan(btn, tlp.GetColumnSpan(btn) + 1)
-                ShowValues(tlp.GetColumnSpan(btn), tlp.GetRowSpan(btn))
             End If
         End If
+        ShowValues(tlp.GetColumnSpan(btn), tlp.GetRowSpan(btn))
     End Sub
 
     Private Sub DecreaseColumnSpan(btn As VKButton)

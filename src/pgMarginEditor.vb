@@ -145,10 +145,10 @@ Public Class pgUIMarginEditor
                     ' returned MarginValue.
                     If TypeOf context.Instance Is KeyOptions Then
                         editor.SelectedButtons.Add(CType(context.Instance, KeyOptions).GetOwner)
-                    ElseIf TypeOf context.Instance Is KeyOptions() Then
-                        Dim keyOpts As KeyOptions() = CType(context.Instance, KeyOptions())
+                    ElseIf TypeOf context.Instance Is Object() Then
+                        Dim keyOpts As Object() = CType(context.Instance, Object())
                         For i = 0 To keyOpts.Length - 1
-                            editor.SelectedButtons.Add(keyOpts(i).GetOwner)
+                            editor.SelectedButtons.Add(CType(keyOpts(i), KeyOptions).GetOwner)
                         Next
 
                     ElseIf TypeOf context.Instance Is KeyboardOptions Then

@@ -39,6 +39,6 @@ Public Class pgSoundSelector
             SelectedSound = New SoundB64(Convert.ToBase64String(File.ReadAllBytes(f.SelectedFile)), -1)
             mEditorService.CloseDropDown()
         End If
-        f.Close()
+        f.Dispose()
     End Sub
 End Class

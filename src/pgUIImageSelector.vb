@@ -11,7 +11,7 @@ Public Class pgUIImageSelector
     Inherits UITypeEditor
     Public Overrides Sub PaintValue(ByVal e As PaintValueEventArgs)
         'This is where the preview image is painted. It's called everytime anything is changed
-        e.Graphics.DrawImage(DirectCast(e.Value, Image), e.Bounds)
+        If e.Value IsNot Nothing Then e.Graphics.DrawImage(DirectCast(e.Value, Image), e.Bounds)
     End Sub
     Public Overrides Function GetPaintValueSupported(ByVal context As System.ComponentModel.ITypeDescriptorContext) As Boolean
         'Tell vb that we do indeed use the PaintValue Sub
@@ -47,14 +47,14 @@ Public Class pgUIImageSelector
 
                     ctl.PropertyName = context.PropertyDescriptor.Name
 
-                    ' The grid passes one KeyOptions for a single selection or an array when
+                    ' The grid passes one KeyOptions for a single selection or an object array when
                     ' several keys are selected, and every owner is collected.
                     If TypeOf context.Instance Is KeyOptions Then
                         ctl.SelectedButtons.Add(CType(context.Instance, KeyOptions).GetOwner())
-                    ElseIf TypeOf context.Instance Is KeyOptions() Then
-                        Dim k As KeyOptions() = CType(context.Instance, KeyOptions())
+                    ElseIf TypeOf context.Instance Is Object() Then
+                        Dim k As Object() = CType(context.Instance, Object())
                         For i As Integer = 0 To k.Length - 1
-                            ctl.SelectedButtons.Add(k(i).GetOwner())
+                            ctl.SelectedButtons.Add(CType(k(i), KeyOptions).GetOwner())
                         Next
 
                     End If

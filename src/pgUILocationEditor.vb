@@ -38,8 +38,8 @@ Public Class pgUILocationEditor
                             Return myLocationEditor.SizeValue
                         End If
                         Return myLocationEditor.LocationValue
-                    ElseIf TypeOf context.Instance Is KeyOptions() Then
-                        For Each kpo As KeyOptions In DirectCast(context.Instance, KeyOptions())
+                    ElseIf TypeOf context.Instance Is Object() Then
+                        For Each kpo As KeyOptions In DirectCast(context.Instance, Object())
                             myLocationEditor.SelectedButtons.Add(kpo.GetOwner)
                         Next
                         editorService.DropDownControl(myLocationEditor)

@@ -26,7 +26,7 @@ Public Class pgUIScanCode
                         ' dismissed without OK.
                         editorService.DropDownControl(box)
                         Return box.KeyStroke
-                    ElseIf TypeOf context.Instance Is KeyOptions() Then
+                    ElseIf TypeOf context.Instance Is Object() Then
                         MessageBox.Show("Key stroke must be specified for each individual key.", gstrApplicationTitle, MessageBoxButtons.OK, MessageBoxIcon.Exclamation)
                     End If
                 End Using

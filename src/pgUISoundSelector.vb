@@ -34,10 +34,10 @@ Public Class pgUISoundSelector
 
             If TypeOf context.Instance Is KeyOptions Then
                 selector.SelectedButtons.Add(CType(context.Instance, KeyOptions).GetOwner)
-            ElseIf TypeOf context.Instance Is KeyOptions() Then
-                Dim arr As KeyOptions() = CType(context.Instance, KeyOptions())
+            ElseIf TypeOf context.Instance Is Object() Then
+                Dim arr As Object() = CType(context.Instance, Object())
                 For i As Integer = 0 To arr.Length - 1
-                    selector.SelectedButtons.Add(arr(i).GetOwner)
+                    selector.SelectedButtons.Add(CType(arr(i), KeyOptions).GetOwner)
                 Next
             End If
 

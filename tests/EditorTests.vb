@@ -31,6 +31,20 @@ Public Class EditorTests
                    Assert.False(f.Visible)
                    Assert.Equal(n, e.tblEditorTable.Controls.Count)
                    Assert.Equal("Keyboard Editor - <Default Keyboard>", e.Text)
+                   Ui.Click(At(e, 0, 0))
+                   e.tbDelete.PerformClick()
+                   Dim asked As Boolean
+                   File.Delete("<Default Keyboard>")
+                   Ui.AnswerMessage(DialogResult.Yes)
+                   Ui.WhenShown("DialogForm", Sub(d)
+                                                  asked = True
+                                                  d.DialogResult = DialogResult.Cancel
+                                              End Sub)
+                   e.NewToolStripMenuItem.PerformClick()
+                   Assert.True(asked)
+                   Assert.False(File.Exists("<Default Keyboard>"))
+                   Assert.Equal(n - 1, e.tblEditorTable.Controls.Count)
+                   Ui.AnswerMessage(DialogResult.No)
                    Ui.WhenShown("frmGridSize", Sub(g)
                                                    CType(g, frmGridSize).updColumn.Value = 10
                                                    CType(g, frmGridSize).updRow.Value = 3
@@ -197,12 +211,13 @@ Public Class EditorTests
                    Dim f = Ui.StartMain(Ui.Ini())
                    Dim e = OpenEditor(f)
                    Dim esc = At(e, 0, 0), f1 = At(e, 3, 0)
-                   Dim drop = Sub(target As Control, cell As Point)
-                                  Dim p As Point = e.tblEditorTable.PointToScreen(cell)
-                                  Dim args As New DragEventArgs(New DataObject(esc), 0, p.X, p.Y, DragDropEffects.Move, DragDropEffects.Move)
-                                  Ui.Raise(target, "DragOver", args)
-                                  Ui.Raise(target, "DragDrop", args)
-                              End Sub
+                   Dim dropKey = Sub(key As VKButton, target As Control, cell As Point)
+                                     Dim p As Point = e.tblEditorTable.PointToScreen(cell)
+                                     Dim args As New DragEventArgs(New DataObject(key), 0, p.X, p.Y, DragDropEffects.Move, DragDropEffects.Move)
+                                     Ui.Raise(target, "DragOver", args)
+                                     Ui.Raise(target, "DragDrop", args)
+                                 End Sub
+                   Dim drop = Sub(target As Control, cell As Point) dropKey(esc, target, cell)
                    drop(f1, Point.Empty)
                    Assert.Equal(3, e.tblEditorTable.GetColumn(esc))
                    Assert.Equal(0, e.tblEditorTable.GetColumn(f1))
@@ -213,6 +228,20 @@ Public Class EditorTests
                    drop(e.tblEditorTable, New Point(widths.Take(11).Sum() + 2, 2))
                    Assert.Equal(New TableLayoutPanelCellPosition(11, 0), e.tblEditorTable.GetCellPosition(esc))
                    Assert.Equal(1, e.tblEditorTable.GetColumnSpan(esc))
+                   ' F12 dropped on the one free cell beside it moves there and keeps its width.
+                   Dim f12 = At(e, 27, 0)
+                   dropKey(f12, e.tblEditorTable, New Point(widths.Take(29).Sum() + 2, 2))
+                   Assert.Equal(New TableLayoutPanelCellPosition(28, 0), e.tblEditorTable.GetCellPosition(f12))
+                   Assert.Equal(2, e.tblEditorTable.GetColumnSpan(f12))
+                   ' Backspace, 4 wide, dropped on the last cell ends there.
+                   Dim back = e.tblEditorTable.GetButton(VirtualKeys.Code.Back)
+                   dropKey(back, e.tblEditorTable, New Point(widths.Take(43).Sum() + 2, 2))
+                   Assert.Equal(New TableLayoutPanelCellPosition(40, 0), e.tblEditorTable.GetCellPosition(back))
+                   Assert.Equal(4, e.tblEditorTable.GetColumnSpan(back))
+                   ' A file or text dragged onto a key is refused.
+                   Dim text As New DragEventArgs(New DataObject("text"), 0, 0, 0, DragDropEffects.All, DragDropEffects.Move)
+                   Ui.Raise(f12, "DragEnter", text)
+                   Assert.Equal(DragDropEffects.None, text.Effect)
                    Ui.Click(esc)
                    e.RepeatToolStripMenuItem.PerformClick()
                    Dim copy = Selected(e).Single
@@ -253,6 +282,12 @@ Public Class EditorTests
                    Ui.Click(At(e, 5, 0))
                    e.tbDelete.PerformClick()
                    Dim n As Integer = e.tblEditorTable.Controls.Count
+                   ' A save that cannot be written leaves the layout unsaved and whole.
+                   e.mDocumentTrack.FileName = Ui.Folder
+                   Ui.AnswerMessage(DialogResult.Yes)
+                   e.SaveToolStripMenuItem.PerformClick()
+                   Assert.NotNull(Ui.LastMessage)
+                   Assert.True(e.mDocumentTrack.Changed)
                    e.mDocumentTrack.FileName = kbl
                    e.SaveToolStripMenuItem.PerformClick()
                    Assert.False(e.mDocumentTrack.Changed)
@@ -285,22 +320,34 @@ Public Class EditorTests
     End Sub
 
     <Fact>
-    Public Sub NewLayoutWithOneKeyIsSavedAndOpensAtTheEditorsSize()
+    Public Sub NewLayoutIsSavedEmptyThenWithOneKeyAndOpensAtTheEditorsSize()
         Ui.Run(Sub()
                    Dim f = Ui.StartMain(Ui.Ini())
                    f.mnuKBNewKeyboard.PerformClick()
                    Dim e = Editor()
                    Dim kbl As String = Path.Combine(Ui.Folder, "new.kbl")
                    File.Delete(kbl)
-                   Ui.WhenShown("frmSelectScanCode", Sub(d)
-                                                         CType(d, frmSelectScanCode).ScanCodeList1.Items.Cast(Of ListViewItem).First(Function(i) i.Text = "A").Selected = True
-                                                         CType(d, frmSelectScanCode).btnOK.PerformClick()
-                                                     End Sub)
-                   e.tbNewButton.PerformClick()
+                   Dim addA = Sub()
+                                  Ui.WhenShown("frmSelectScanCode", Sub(d)
+                                                                        CType(d, frmSelectScanCode).ScanCodeList1.Items.Cast(Of ListViewItem).First(Function(i) i.Text = "A").Selected = True
+                                                                        CType(d, frmSelectScanCode).btnOK.PerformClick()
+                                                                    End Sub)
+                                  Editor().tbNewButton.PerformClick()
+                              End Sub
+                   addA()
+                   e.tbDelete.PerformClick()
                    e.mDocumentTrack.FileName = kbl
                    e.SaveToolStripMenuItem.PerformClick()
                    Dim area As New Size(e.spMain.Panel1.Width, e.spKeyboard.Panel1.Height)
                    e.Close()
+                   Assert.Equal(0, f.tblKeyboard.Controls.Count)
+                   ' The empty layout opens with no key selected; the first key added takes the
+                   ' default style.
+                   f.mnuKBEditKeyboard.PerformClick()
+                   addA()
+                   Assert.Equal(Color.FromArgb(242, 247, 251), At(Editor(), 0, 0).Options.BackColor)
+                   Editor().SaveToolStripMenuItem.PerformClick()
+                   Editor().Close()
                    Assert.True(f.Visible)
                    Assert.Equal(area, f.tblKeyboard.Options.InitialSize)
                    Assert.True(f.Height > area.Height, f.Size.ToString)

@@ -68,7 +68,7 @@ Public Class GridRuleTests
                        Assert.Equal(4, t.GetRowSpan(k))
                        k.Options.Size = New MySize(0, 6)
                        Assert.Equal(1, t.GetColumnSpan(k))
-                       Assert.Equal(6, t.GetRowSpan(k))
+                       Assert.Equal(4, t.GetRowSpan(k))
                    End Using
                End Sub)
     End Sub
