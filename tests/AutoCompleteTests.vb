@@ -76,6 +76,10 @@ Public Class AutoCompleteTests
                    add.TextBox1.Text = "zoo"
                    add.btnOK.PerformClick()
                    Assert.Contains("zoo|1", File.ReadAllLines(Path.Combine(DataFolder, "History.txt")))
+                   f.lvMostUsed.Items.Cast(Of ListViewItem).First(Function(i) i.Text = "zoo").Selected = True
+                   Ui.AnswerMessage(DialogResult.Yes)
+                   f.mnuDictionaryDelete.PerformClick()
+                   Assert.DoesNotContain("zoo|1", File.ReadAllLines(Path.Combine(DataFolder, "History.txt")))
                    Ui.Raise(f.lvMostUsed, "MouseDown", New MouseEventArgs(MouseButtons.Left, 1, 2, 2, 0))
                    f.mnuDictionaryAdd.PerformClick()
                    add.btnCancel.PerformClick()
