@@ -575,15 +575,9 @@ Public Class frmKeyboardEditor
         Dim cnt As Integer
         For i As Integer = mDropCell.Column + 1 To Me.tblEditorTable.ColumnCount - 1
             Dim c As Control = Me.tblEditorTable.GetControlFromPosition(i, mDropCell.Row)
-            If c Is Nothing Then
-                cnt += 1
-            Else
-                If Not c.Equals(b) Then
-                    Exit For
-                End If
-                ' A cell the dragged key holds itself is free for it.
-                cnt += 1
-            End If
+            ' A cell the dragged key holds itself is free for it.
+            If c IsNot Nothing AndAlso Not c.Equals(b) Then Exit For
+            cnt += 1
         Next
         Return cnt
     End Function
@@ -592,15 +586,9 @@ Public Class frmKeyboardEditor
         Dim cnt As Integer
         For i As Integer = mDropCell.Column - 1 To 0 Step -1
             Dim c As Control = Me.tblEditorTable.GetControlFromPosition(i, mDropCell.Row)
-            If c Is Nothing Then
-                cnt += 1
-            Else
-                If Not c.Equals(b) Then
-                    Exit For
-                End If
-                ' A cell the dragged key holds itself is free for it.
-                cnt += 1
-            End If
+            ' A cell the dragged key holds itself is free for it.
+            If c IsNot Nothing AndAlso Not c.Equals(b) Then Exit For
+            cnt += 1
         Next
         Return cnt
     End Function
