@@ -188,7 +188,7 @@ Public Class MyTableLayoutPanel
                 ' match the one in HideNumpadKeys.
                 If objVKB.Options.Type = VKButton.KeyType.Numpad Then
                     mNumpadKeysInfo.Add(xChild)
-                ElseIf objVKB.Options.StrokeOnLeftClick.ScanCode = 144 Then
+                ElseIf objVKB.Options.StrokeOnLeftClick.ScanCode = VirtualKeys.Code.NumLock Then
                     mNumpadKeysInfo.Add(xChild)
                 End If
             Next
@@ -273,8 +273,8 @@ Public Class MyTableLayoutPanel
         objVKB.Options.ToolTipIntialDelay = CInt(GetElementValue(xChild, KBXNames.ToolTipIntialDelay))
         ' Any value other than "0", including a missing element, turns the tooltip on. The same
         ' applies to ToolTipIsBalloon below.
-        objVKB.Options.ToolTipEnabled = CType(If(GetElementValue(xChild, KBXNames.ToolTipEnabled) = "0", False, True), Boolean)
-        objVKB.Options.ToolTipIsBalloon = CType(If(GetElementValue(xChild, KBXNames.ToolTipIsBalloon) = "0", False, True), Boolean)
+        objVKB.Options.ToolTipEnabled = If(GetElementValue(xChild, KBXNames.ToolTipEnabled) = "0", False, True)
+        objVKB.Options.ToolTipIsBalloon = If(GetElementValue(xChild, KBXNames.ToolTipIsBalloon) = "0", False, True)
         ' Sound holds an index into the sound cache, or is empty for none. SoundIndex must be
         ' present because CInt of an empty string throws.
         objVKB.Options.Sound = New SoundB64(GetSound(GetElementValue(xChild, KBXNames.Sound)), CInt(GetElementValue(xChild, KBXNames.SoundIndex)))
@@ -290,14 +290,12 @@ Public Class MyTableLayoutPanel
     ''' </summary>
     Private Function GetImage(ByVal strID As String) As Image
         If strID = String.Empty Then Return Nothing
-        Dim obj As Object = mImagesCache.Item(CInt(strID))
-        Return Image.FromStream(New MemoryStream(Convert.FromBase64String(CStr(obj))))
+        Return Image.FromStream(New MemoryStream(Convert.FromBase64String(mImagesCache.Item(CInt(strID)))))
     End Function
 
     Private Function GetSound(ByVal strID As String) As String
         If strID = String.Empty Then Return String.Empty
-        Dim obj As Object = mSoundCache.Item(CInt(strID))
-        Return CStr(obj)
+        Return mSoundCache.Item(CInt(strID))
     End Function
 
     ''' <summary>
@@ -306,9 +304,9 @@ Public Class MyTableLayoutPanel
     Private Function GetElementValue(ByVal xNode As XmlNode, ByVal strElementName As String) As String
         Dim strReturn As String = String.Empty
         If xNode IsNot Nothing Then
-            Dim xChemicalChild As XmlNode = xNode.SelectSingleNode(strElementName)
-            If xChemicalChild IsNot Nothing Then
-                strReturn = xChemicalChild.InnerText
+            Dim xChild As XmlNode = xNode.SelectSingleNode(strElementName)
+            If xChild IsNot Nothing Then
+                strReturn = xChild.InnerText
             End If
         End If
         Return strReturn
@@ -463,7 +461,7 @@ Public Class MyTableLayoutPanel
             strText.AppendLine(GetCloseTag(KBXNames.Root))
 
             ' Read opens these bytes with Zip.UnZip.
-            File.WriteAllBytes(strFile, Zip.af(strText.ToString))
+            File.WriteAllBytes(strFile, Zip.Zip(strText.ToString))
             Return True
         Catch ex As Exception
             Common.DebugMessage(ex)
@@ -760,7 +758,7 @@ Public Class MyTableLayoutPanel
         For i As Integer = Me.Controls.Count - 1 To 0 Step -1
             If CType(Me.Controls(i), VKButton).Options.Type = VKButton.KeyType.Numpad Then
                 Me.Controls(i).Dispose()
-            ElseIf CType(Me.Controls(i), VKButton).Options.StrokeOnLeftClick.ScanCode = 144 Then
+            ElseIf CType(Me.Controls(i), VKButton).Options.StrokeOnLeftClick.ScanCode = VirtualKeys.Code.NumLock Then
                 Me.Controls(i).Dispose()
             End If
         Next
@@ -826,29 +824,29 @@ Public Class MyTableLayoutPanel
                 intX = CInt(GetElementValue(xNode, KBXNames.Column))
                 intY = CInt(GetElementValue(xNode, KBXNames.Row))
                 objButton = CType(Me.GetControlFromPosition(intX, intY), VKButton)
-                If objButton.Options.StrokeOnLeftClick.ScanCode = 96 Then
+                If objButton.Options.StrokeOnLeftClick.ScanCode = VirtualKeys.Code.Numpad0 Then
                     SwapProperties(objButton, Me.GetButton(vkb.VirtualKeys.Code.Insert))
-                ElseIf objButton.Options.StrokeOnLeftClick.ScanCode = 97 Then
+                ElseIf objButton.Options.StrokeOnLeftClick.ScanCode = VirtualKeys.Code.Numpad1 Then
                     SwapProperties(objButton, Me.GetButton(vkb.VirtualKeys.Code.End))
-                ElseIf objButton.Options.StrokeOnLeftClick.ScanCode = 98 Then
+                ElseIf objButton.Options.StrokeOnLeftClick.ScanCode = VirtualKeys.Code.Numpad2 Then
                     SwapProperties(objButton, Me.GetButton(vkb.VirtualKeys.Code.Down))
-                ElseIf objButton.Options.StrokeOnLeftClick.ScanCode = 99 Then
+                ElseIf objButton.Options.StrokeOnLeftClick.ScanCode = VirtualKeys.Code.Numpad3 Then
                     SwapProperties(objButton, Me.GetButton(vkb.VirtualKeys.Code.Page_Down))
-                ElseIf objButton.Options.StrokeOnLeftClick.ScanCode = 100 Then
+                ElseIf objButton.Options.StrokeOnLeftClick.ScanCode = VirtualKeys.Code.Numpad4 Then
                     SwapProperties(objButton, Me.GetButton(vkb.VirtualKeys.Code.Left))
-                ElseIf objButton.Options.StrokeOnLeftClick.ScanCode = 101 Then
+                ElseIf objButton.Options.StrokeOnLeftClick.ScanCode = VirtualKeys.Code.Numpad5 Then
                     objButton.Options.StrokeOnLeftClick = New KeyStroke(GetElementValue(xNode, KBXNames.StrokeOnLeftClick))
                     objButton.Options.Icon = Nothing
                     objButton.Options.Text = String.Empty
-                ElseIf objButton.Options.StrokeOnLeftClick.ScanCode = 102 Then
+                ElseIf objButton.Options.StrokeOnLeftClick.ScanCode = VirtualKeys.Code.Numpad6 Then
                     SwapProperties(objButton, Me.GetButton(vkb.VirtualKeys.Code.Right))
-                ElseIf objButton.Options.StrokeOnLeftClick.ScanCode = 103 Then
+                ElseIf objButton.Options.StrokeOnLeftClick.ScanCode = VirtualKeys.Code.Numpad7 Then
                     SwapProperties(objButton, Me.GetButton(vkb.VirtualKeys.Code.Home))
-                ElseIf objButton.Options.StrokeOnLeftClick.ScanCode = 104 Then
+                ElseIf objButton.Options.StrokeOnLeftClick.ScanCode = VirtualKeys.Code.Numpad8 Then
                     SwapProperties(objButton, Me.GetButton(vkb.VirtualKeys.Code.Up))
-                ElseIf objButton.Options.StrokeOnLeftClick.ScanCode = 105 Then
+                ElseIf objButton.Options.StrokeOnLeftClick.ScanCode = VirtualKeys.Code.Numpad9 Then
                     SwapProperties(objButton, Me.GetButton(vkb.VirtualKeys.Code.Page_Up))
-                ElseIf objButton.Options.StrokeOnLeftClick.ScanCode = 110 Then
+                ElseIf objButton.Options.StrokeOnLeftClick.ScanCode = VirtualKeys.Code.[Decimal] Then
                     SwapProperties(objButton, Me.GetButton(vkb.VirtualKeys.Code.Delete))
                 End If
             Next

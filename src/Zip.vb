@@ -15,7 +15,7 @@ Public Class Zip
         End Using
     End Function
 
-    Public Shared Function af(ByVal strText As String) As Byte()
+    Public Shared Function Zip(ByVal strText As String) As Byte()
         Dim ms As New MemoryStream
         Using gz As New GZipStream(ms, CompressionMode.Compress)
             Dim b As Byte() = Encoding.UTF8.GetBytes(strText)
