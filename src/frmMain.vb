@@ -33,17 +33,17 @@ Partial Public Class frmMain
                     If m.WParam = IntPtr.Zero Then
                         m.WParam = mintActiveBorder
                     Else
-                        ' Field i counts activations and is used only here; the locals named i
-                        ' elsewhere shadow it. On the first activation, focus goes back to the
-                        ' captured window. On the next one, a normal window minimizes and i stays
-                        ' at 1. Once minimized, i resets to 0 and focus is handed back again.
-                        i += 1
-                        If i >= 2 Then
+                        ' mintActivationCount counts activations and is used only here. On the
+                        ' first activation, focus goes back to the captured window. On the next
+                        ' one, a normal window minimizes and the count stays at 1. Once minimized,
+                        ' it resets to 0 and focus is handed back again.
+                        mintActivationCount += 1
+                        If mintActivationCount >= 2 Then
                             If WindowState = FormWindowState.Normal Then
-                                i = 1
+                                mintActivationCount = 1
                                 WindowState = FormWindowState.Minimized
                             Else
-                                i = 0
+                                mintActivationCount = 0
                                 NativeMethods.SetForegroundWindow(mintForegroundWindow)
                             End If
                         Else
@@ -135,11 +135,11 @@ Partial Public Class frmMain
     ''' </summary>
     Private Sub tmrHover_Tick(ByVal sender As Object, ByVal e As System.EventArgs) Handles tmrHover.Tick
         If sender Is Nothing Then
-            j = 0
+            mintHoverStep = 0
         Else
-            j += 1
-            If j >= 5 Then
-                j = 0
+            mintHoverStep += 1
+            If mintHoverStep >= 5 Then
+                mintHoverStep = 0
                 tmrHover.Stop()
                 pnlProgressBar.Visible = False
 
@@ -166,7 +166,7 @@ Partial Public Class frmMain
 
                 If gSettings.PlaySound = "1" Then mbPressedKey.Options.Sound.Play()
             Else
-                pnlProgressBar.Width = j * CInt(mbPressedKey.Width / 4)
+                pnlProgressBar.Width = mintHoverStep * CInt(mbPressedKey.Width / 4)
             End If
         End If
     End Sub
@@ -232,7 +232,7 @@ Partial Public Class frmMain
     ''' </summary>
     Private mintKeyboardDelay As Integer = (SystemInformation.KeyboardDelay + 1) * 400
     Private mbCapsLock As VKButton, mbNumLock As VKButton
-    Private WithEvents mTimer2 As New Timer With {.Interval = 250, .Enabled = False}
+    Private WithEvents tmrDonate As New Timer With {.Interval = 250, .Enabled = False}
     Private mstrCornerTip As String
     Private WithEvents tmrMoveToCorner As New Timer
     ''' <summary>
@@ -258,7 +258,7 @@ Partial Public Class frmMain
     ''' <summary>
     ''' Mouse button of the last press, reused by the repeater.
     ''' </summary>
-    Private mnuButton As MouseButtons
+    Private mRepeatMouseButton As MouseButtons
 
     ''' <summary>
     ''' A value of mb &gt;= 0 takes the mouse button from the key that was just pressed. The
@@ -266,18 +266,18 @@ Partial Public Class frmMain
     ''' started the press. Modifiers go down before the key and come up after it.
     ''' </summary>
     Private Sub SendPressedKey(Optional ByVal mb As Integer = -1)
-        If mb >= 0 Then mnuButton = mbPressedKey.MouseButton
-        If mnuButton = MouseButtons.Left Then
+        If mb >= 0 Then mRepeatMouseButton = mbPressedKey.MouseButton
+        If mRepeatMouseButton = MouseButtons.Left Then
             ModifiersDown(mbPressedKey.Options.StrokeOnLeftClick.Modifiers)
             SendHotkeyButton(mbPressedKey.Options.StrokeOnLeftClick.ScanCode)
             ModifiersUp(mbPressedKey.Options.StrokeOnLeftClick.Modifiers)
 
-        ElseIf mnuButton = MouseButtons.Right Then
+        ElseIf mRepeatMouseButton = MouseButtons.Right Then
             ModifiersDown(mbPressedKey.Options.StrokeOnRightClick.Modifiers)
             SendHotkeyButton(mbPressedKey.Options.StrokeOnRightClick.ScanCode)
             ModifiersUp(mbPressedKey.Options.StrokeOnRightClick.Modifiers)
 
-        ElseIf mnuButton = MouseButtons.Middle Then
+        ElseIf mRepeatMouseButton = MouseButtons.Middle Then
             ModifiersDown(mbPressedKey.Options.StrokeOnMiddleClick.Modifiers)
             SendHotkeyButton(mbPressedKey.Options.StrokeOnMiddleClick.ScanCode)
             ModifiersUp(mbPressedKey.Options.StrokeOnMiddleClick.Modifiers)
@@ -290,23 +290,23 @@ Partial Public Class frmMain
         If k > 0 Then Keyboard.KeyPress(k)
     End Sub
 
-    Dim i, j As Integer
+    Dim mintActivationCount, mintHoverStep As Integer
 
     Public Sub VKB_MouseClick(ByVal btn As VKButton)
-        Dim i As Integer
+        Dim intScanCode As Integer
         mbPressedKey = btn
 
         If btn.MouseButton = MouseButtons.Left Then
-            i = mbPressedKey.Options.StrokeOnLeftClick.ScanCode
+            intScanCode = mbPressedKey.Options.StrokeOnLeftClick.ScanCode
         ElseIf btn.MouseButton = MouseButtons.Right Then
-            i = mbPressedKey.Options.StrokeOnRightClick.ScanCode
+            intScanCode = mbPressedKey.Options.StrokeOnRightClick.ScanCode
         ElseIf btn.MouseButton = MouseButtons.Middle Then
-            i = mbPressedKey.Options.StrokeOnMiddleClick.ScanCode
+            intScanCode = mbPressedKey.Options.StrokeOnMiddleClick.ScanCode
         End If
 
         ' Negative scan codes stand for window actions, not keystrokes.
-        If i < 0 Then
-            Select Case i
+        If intScanCode < 0 Then
+            Select Case intScanCode
                 Case VKButton.SpecialActionCode.Exit
                     mnuMMExit.PerformClick()
                 Case VKButton.SpecialActionCode.Minimize
@@ -364,7 +364,7 @@ Partial Public Class frmMain
         ' Instead of pass BTN as arg we can use mbPresedKey :)
         If btn.Options.Type = VKButton.KeyType.Letter OrElse btn.Options.Type = VKButton.KeyType.FixedText _
             OrElse btn.Options.Type = VKButton.KeyType.Function OrElse btn.Options.Type = VKButton.KeyType.Numpad OrElse btn.Options.Type = VKButton.KeyType.Multimedia Then
-            VKB_MouseUp_2(btn)
+            VKB_TypingKeyMouseUp(btn)
         ElseIf btn.Options.Type = VKButton.KeyType.Modifier Then
             VKB_Modifier_MouseUp(btn)
         ElseIf btn.Options.StrokeOnLeftClick.ScanCode = VirtualKeys.Code.CapsLock Then
@@ -383,7 +383,7 @@ Partial Public Class frmMain
     ''' shift text, and middle click feeds nothing. Latched modifiers are then released, so they
     ''' apply to one key only.
     ''' </summary>
-    Private Sub VKB_MouseUp_2(ByVal btn As VKButton)
+    Private Sub VKB_TypingKeyMouseUp(ByVal btn As VKButton)
         tmrKeyRepeater.Stop()
 
         If mnuMMAutoCompleteVisible.Checked Then
@@ -450,20 +450,20 @@ Partial Public Class frmMain
     ''' </summary>
     Public Sub ReadKeyboard(ByVal strFile As String, ByVal blnCheckMenu As Boolean)
         If Not File.Exists(strFile) Then
-            If strFile <> "<Default Keyboard>" AndAlso strFile <> "<3D Keys>" AndAlso strFile <> "<Windows 7 Keyboard>" Then strFile = "<Default Keyboard>"
+            If strFile <> gstrDefaultKeyboard AndAlso strFile <> gstr3DKeyboard AndAlso strFile <> gstrWin7Keyboard Then strFile = gstrDefaultKeyboard
         End If
 
-        If strFile = "<Default Keyboard>" Then
+        If strFile = gstrDefaultKeyboard Then
             tblKeyboard.Read(My.Resources.kbDefaultKeyboard, VKButton.Mode.NormalButton)
             mnuKBLoadDefault.Checked = True
             mnuKBLoad3DGlass.Checked = False
             mnuKBLoadWin7.Checked = False
-        ElseIf strFile = "<3D Keys>" Then
+        ElseIf strFile = gstr3DKeyboard Then
             tblKeyboard.Read(My.Resources.kbKeys3D, VKButton.Mode.NormalButton)
             mnuKBLoadDefault.Checked = False
             mnuKBLoad3DGlass.Checked = True
             mnuKBLoadWin7.Checked = False
-        ElseIf strFile = "<Windows 7 Keyboard>" Then
+        ElseIf strFile = gstrWin7Keyboard Then
             tblKeyboard.Read(My.Resources.kbWin7, VKButton.Mode.NormalButton)
             mnuKBLoadDefault.Checked = False
             mnuKBLoad3DGlass.Checked = False
@@ -521,12 +521,12 @@ Partial Public Class frmMain
             ' from the layout's.
             If mnuMMTitleBarVisible.Checked = Not tblKeyboard.Options.TitleVisible Then mnuMMTitleBarVisible.PerformClick()
 
-            Dim sngHotkeyBarHeight As Integer = If(spMainSplitter.Panel1Collapsed, 0, spMainSplitter.Panel1.Height)
-            Dim sngTitleBarHeight As Integer = If(mnuMMTitleBarVisible.Checked, pnlFormTitleBar.Height, 0)
+            Dim intHotkeyBarHeight As Integer = If(spMainSplitter.Panel1Collapsed, 0, spMainSplitter.Panel1.Height)
+            Dim intTitleBarHeight As Integer = If(mnuMMTitleBarVisible.Checked, pnlFormTitleBar.Height, 0)
             ' Seven 3D border widths are added to each side length; with a 2 px border that is 14
             ' px.
             Me.Size = New Size(tblKeyboard.Options.InitialSize.Width + SystemInformation.Border3DSize.Width * 7, _
-                                tblKeyboard.Options.InitialSize.Height + sngHotkeyBarHeight + sngTitleBarHeight + SystemInformation.Border3DSize.Height * 7)
+                                tblKeyboard.Options.InitialSize.Height + intHotkeyBarHeight + intTitleBarHeight + SystemInformation.Border3DSize.Height * 7)
             AdjustDictionayList()
             If mnuMMAutoCompleteVisible.Checked = Not tblKeyboard.Options.AutoCompleteVisible Then mnuMMAutoCompleteVisible.PerformClick()
             tblKeyboard.ResumeKeyLayout()
@@ -538,14 +538,14 @@ Partial Public Class frmMain
 
     Public Sub ReadHotkeyBar(ByVal strFile As String)
         If Not File.Exists(strFile) Then
-            If strFile <> "<Default HotkeyBar>" AndAlso strFile <> "<3D Keys HotkeyBar>" Then strFile = "<Default HotkeyBar>"
+            If strFile <> gstrDefaultHotkeyBar AndAlso strFile <> gstr3DHotkeyBar Then strFile = gstrDefaultHotkeyBar
         End If
 
-        If strFile = "<Default HotkeyBar>" Then
+        If strFile = gstrDefaultHotkeyBar Then
             tblHotkeyBar.Read(My.Resources.kbDefaultHotkey, VKButton.Mode.HotkeyButton)
             mnuHKLoadDefaultHotkeyBar.Checked = True
             mnuHKLoad3DGlassHotkeyBar.Checked = False
-        ElseIf strFile = "<3D Keys HotkeyBar>" Then
+        ElseIf strFile = gstr3DHotkeyBar Then
             tblHotkeyBar.Read(My.Resources.kbKeys3DHotkey, VKButton.Mode.HotkeyButton)
             mnuHKLoadDefaultHotkeyBar.Checked = False
             mnuHKLoad3DGlassHotkeyBar.Checked = True
@@ -760,11 +760,11 @@ Partial Public Class frmMain
         tblKeyboard.Show()
     End Sub
 
-    Private Sub mnuContextMinimize_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles mnuMMMinimize.Click
+    Private Sub mnuMMMinimize_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles mnuMMMinimize.Click
         WindowState = FormWindowState.Minimized
     End Sub
 
-    Private Sub mnuContextExit_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles mnuMMExit.Click
+    Private Sub mnuMMExit_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles mnuMMExit.Click
         Close()
     End Sub
 
@@ -782,10 +782,10 @@ Partial Public Class frmMain
         ' Static: remembers the hotkey bar height plus splitter, measured while visible, so hiding
         ' and re-showing keeps the form's other parts the same size. If the bar is shown without
         ' having been hidden first, the value is 0 and the height does not change.
-        Static i As Integer
-        If mnuMMHotkeyBarVisible.Checked Then i = spMainSplitter.Panel1.Height + spMainSplitter.SplitterWidth + 1
+        Static intHotkeyBarHeight As Integer
+        If mnuMMHotkeyBarVisible.Checked Then intHotkeyBarHeight = spMainSplitter.Panel1.Height + spMainSplitter.SplitterWidth + 1
         mnuMMHotkeyBarVisible.Checked = Not mnuMMHotkeyBarVisible.Checked
-        If mnuMMHotkeyBarVisible.Checked Then Me.Height += i Else Me.Height -= i
+        If mnuMMHotkeyBarVisible.Checked Then Me.Height += intHotkeyBarHeight Else Me.Height -= intHotkeyBarHeight
         mnuHK.Enabled = mnuMMHotkeyBarVisible.Checked
 
         For Each mnu As ToolStripItem In mnuHK.DropDownItems
@@ -803,15 +803,15 @@ Partial Public Class frmMain
         gSettings.NumericKeyPadVisible = If(mnuMMNumericKeyPadVisible.Checked, "1", "0")
     End Sub
 
-    Private z As Integer
+    Private mintAutoCompleteWidth As Integer
     Private Sub mnuMMAutoCompleteVisible_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles mnuMMAutoCompleteVisible.Click
         If mnuMMAutoCompleteVisible.Checked Then
             If gSettings.AutoCompleteSide = "0" Then
                 ' Width of the autocomplete panel, measured while visible. Side "0" keeps it in
                 ' Panel2, beyond the splitter; side "1" keeps it in Panel1.
-                z = Math.Abs(spKeyboard.Width - spKeyboard.SplitterDistance)
+                mintAutoCompleteWidth = Math.Abs(spKeyboard.Width - spKeyboard.SplitterDistance)
             Else
-                z = spKeyboard.SplitterDistance
+                mintAutoCompleteWidth = spKeyboard.SplitterDistance
             End If
         End If
 
@@ -819,7 +819,7 @@ Partial Public Class frmMain
         gSettings.AutoCompleteVisible = If(mnuMMAutoCompleteVisible.Checked, "1", "0")
         Me.SuspendLayout()
 
-        If mnuMMAutoCompleteVisible.Checked Then Me.Width += z Else Me.Width -= z
+        If mnuMMAutoCompleteVisible.Checked Then Me.Width += mintAutoCompleteWidth Else Me.Width -= mintAutoCompleteWidth
 
         If gSettings.AutoCompleteSide = "0" Then
             spKeyboard.Panel2Collapsed = Not mnuMMAutoCompleteVisible.Checked
@@ -880,15 +880,15 @@ Partial Public Class frmMain
     End Sub
 
     Private Sub mnuKBLoadDefault_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles mnuKBLoadDefault.Click
-        ReadKeyboard("<Default Keyboard>", True)
+        ReadKeyboard(gstrDefaultKeyboard, True)
     End Sub
 
     Private Sub mnuKBLoad3DGlass_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles mnuKBLoad3DGlass.Click
-        ReadKeyboard("<3D Keys>", True)
+        ReadKeyboard(gstr3DKeyboard, True)
     End Sub
 
     Private Sub mnuKBLoadWin7_Click(sender As Object, e As EventArgs) Handles mnuKBLoadWin7.Click
-        ReadKeyboard("<Windows 7 Keyboard>", True)
+        ReadKeyboard(gstrWin7Keyboard, True)
     End Sub
 
     Private Sub mnuKBGetMore_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles mnuKBGetMore.Click
@@ -920,11 +920,11 @@ Partial Public Class frmMain
     End Sub
 
     Private Sub mnuHKLoadDefaultHotkeyBar_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles mnuHKLoadDefaultHotkeyBar.Click
-        ReadHotkeyBar("<Default HotkeyBar>")
+        ReadHotkeyBar(gstrDefaultHotkeyBar)
     End Sub
 
     Private Sub mnuHKLoad3DGlassHotkeyBar_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles mnuHKLoad3DGlassHotkeyBar.Click
-        ReadHotkeyBar("<3D Keys HotkeyBar>")
+        ReadHotkeyBar(gstr3DHotkeyBar)
     End Sub
 
     ''' <summary>
@@ -958,9 +958,9 @@ Partial Public Class frmMain
         WindowState = FormWindowState.Minimized
     End Sub
 
-    Private Sub btnShowMenu_MouseDown(ByVal sender As System.Object, ByVal e As System.Windows.Forms.MouseEventArgs) Handles btnSettings.MouseDown
+    Private Sub btnSettings_MouseDown(ByVal sender As System.Object, ByVal e As System.Windows.Forms.MouseEventArgs) Handles btnSettings.MouseDown
         If e.Button = Windows.Forms.MouseButtons.Left Then
-            If gSettings.SN <> gSettings.SNG Then mTimer2.Start()
+            If gSettings.SN <> gSettings.SNG Then tmrDonate.Start()
             Dim p As Point = pnlFormTitleBar.PointToScreen(btnSettings.Location)
             mnuMainMenu.Show(New Point(p.X, p.Y + btnSettings.Height))
         End If
@@ -1040,7 +1040,7 @@ Partial Public Class frmMain
     Private mstrTypedLetters As String
     Private WithEvents tmrOpacity As New Timer
     Private mintOpacityStep As Integer
-    Private ad As Boolean
+    Private mblnLimitBeeped As Boolean
 
     ''' <summary>
     ''' Focus returns to the target window as soon as either menu closes.
@@ -1127,38 +1127,38 @@ Partial Public Class frmMain
     End Sub
 
     ''' <summary>
-    ''' Opacity is kept between 10 and 100 percent in steps of 10. The flag ad beeps once on
-    ''' reaching a limit and stays silent while steps keep hitting it. From 15, a step of -10 clamps
-    ''' to 10 and beeps; the next one is silent.
+    ''' Opacity is kept between 10 and 100 percent in steps of 10. The flag mblnLimitBeeped beeps
+    ''' once on reaching a limit and stays silent while steps keep hitting it. From 15, a step of -10
+    ''' clamps to 10 and beeps; the next one is silent.
     ''' </summary>
     Private Sub SetOpacity()
-        Dim i As Integer = CInt(gSettings.Opacity)
-        i += mintOpacityStep
+        Dim intOpacity As Integer = CInt(gSettings.Opacity)
+        intOpacity += mintOpacityStep
 
         If mintOpacityStep < 0 Then
-            If i <= 10 Then
-                i = 10
-                If ad = False Then
-                    ad = True
+            If intOpacity <= 10 Then
+                intOpacity = 10
+                If mblnLimitBeeped = False Then
+                    mblnLimitBeeped = True
                     Beep()
                 End If
             Else
-                ad = False
+                mblnLimitBeeped = False
             End If
         Else
-            If i >= 100 Then
-                i = 100
-                If ad = False Then
-                    ad = True
+            If intOpacity >= 100 Then
+                intOpacity = 100
+                If mblnLimitBeeped = False Then
+                    mblnLimitBeeped = True
                     Beep()
                 End If
             Else
-                ad = False
+                mblnLimitBeeped = False
             End If
         End If
 
-        Me.Opacity = i / 100
-        gSettings.Opacity = i
+        Me.Opacity = intOpacity / 100
+        gSettings.Opacity = intOpacity
     End Sub
 
     Private Sub mnuMMCheckForUpdates_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles mnuMMCheckForUpdates.Click
@@ -1170,21 +1170,21 @@ Partial Public Class frmMain
     End Sub
 
     ''' <summary>
-    ''' A reply of "0" counts as a failed check. Unparsable text leaves d at 0, so no update is
-    ''' offered. Versions compare as decimals, so "2.10" ranks below "2.9".
+    ''' A reply of "0" counts as a failed check. Unparsable text leaves decNewVersion at 0, so no
+    ''' update is offered. Versions compare as decimals, so "2.10" ranks below "2.9".
     ''' </summary>
     Private Sub BackgroundWorker1_DoWork(ByVal sender As Object, ByVal e As System.ComponentModel.DoWorkEventArgs) Handles BackgroundWorker1.DoWork
         Dim strNewVersion As String = cFunc.GetDataFromMySite(gSettings.RemoteVersionLink)
         If strNewVersion = "0" Then
             MessageBox.Show(GetText(916), gstrApplicationTitle, MessageBoxButtons.OK, MessageBoxIcon.Error, MessageBoxDefaultButton.Button1)
         Else
-            Dim d As Decimal
-            Decimal.TryParse(strNewVersion, d)
+            Dim decNewVersion As Decimal
+            Decimal.TryParse(strNewVersion, decNewVersion)
 
-            If d > CDec(gstrApplicationVersion) Then
-                Dim b As New frmUpdate With {.NewVersion = strNewVersion}
-                b.ShowDialog()
-                b.Close()
+            If decNewVersion > CDec(gstrApplicationVersion) Then
+                Dim frm As New frmUpdate With {.NewVersion = strNewVersion}
+                frm.ShowDialog()
+                frm.Close()
             Else
                 MessageBox.Show(GetText(917), gstrApplicationTitle, MessageBoxButtons.OK, MessageBoxIcon.Information, MessageBoxDefaultButton.Button1)
             End If
@@ -1305,8 +1305,7 @@ Partial Public Class frmMain
 
         If strText.Length <> 0 AndAlso intD >= 0 Then
             strText = strText.ToLower
-            Dim i As Integer = intD
-            For j As Integer = i To i + 100
+            For j As Integer = intD To intD + 100
                 If j >= mstrDictionary.Length Then Exit For
                 If mstrDictionary(j).ToLower.StartsWith(strText) Then lvAllWords.Items.Add(mstrDictionary(j))
             Next
@@ -1325,31 +1324,30 @@ Partial Public Class frmMain
 
         If strText.Length <> 0 AndAlso intD >= 0 Then
             strText = strText.ToLower
-            Dim Pass(0) As String, Num(0) As Integer
+            Dim strWords(0) As String, intCounts(0) As Integer
             Dim intCurrentIndex As Integer = -1
 
-            Dim i As Integer = intD
-            For j As Integer = i To i + 100
+            For j As Integer = intD To intD + 100
                 If j >= mstrMostUsedWords.Length Then Exit For
                 If mstrMostUsedWords(j).ToLower.StartsWith(strText) Then
                     intCurrentIndex += 1
-                    ReDim Preserve Pass(intCurrentIndex), Num(intCurrentIndex)
+                    ReDim Preserve strWords(intCurrentIndex), intCounts(intCurrentIndex)
                     ' Splits at the last "|", so a word may itself contain "|".
                     Dim intLastIndex As Integer = mstrMostUsedWords(j).LastIndexOf("|"c)
-                    Pass(intCurrentIndex) = mstrMostUsedWords(j).Substring(0, intLastIndex)
-                    Num(intCurrentIndex) = CInt(mstrMostUsedWords(j).Substring(intLastIndex + 1))
+                    strWords(intCurrentIndex) = mstrMostUsedWords(j).Substring(0, intLastIndex)
+                    intCounts(intCurrentIndex) = CInt(mstrMostUsedWords(j).Substring(intLastIndex + 1))
                 End If
             Next
 
             If intCurrentIndex > -1 Then
                 ' Sorts the words by their counts, and the reverse puts the largest count first.
                 ' "hello|3" and "help|7" with prefix "hel" list as help, then hello.
-                Array.Sort(Num, Pass)
-                Array.Reverse(Pass) : Array.Reverse(Num)
+                Array.Sort(intCounts, strWords)
+                Array.Reverse(strWords) : Array.Reverse(intCounts)
 
-                For j As Integer = 0 To Pass.Length - 1
+                For j As Integer = 0 To strWords.Length - 1
                     ' Tag keeps "|count" so Delete can rebuild the exact stored line and find it.
-                    lvMostUsed.Items.Add(Pass(j)).Tag = "|" & Num(j)
+                    lvMostUsed.Items.Add(strWords(j)).Tag = "|" & intCounts(j)
                 Next
 
                 lvMostUsed.Items(0).Selected = True
@@ -1365,7 +1363,7 @@ Partial Public Class frmMain
     ''' </summary>
     Private Function BinarySearchWithPartialMatch(ByVal aArray As String(), ByVal strValue As String, Optional ByVal blnIgnoreCase As Boolean = True) As Integer
         Dim intIndex As Integer = -1
-        Dim intBinarySearchResult As Integer = Array.BinarySearch(aArray, strValue, New aComparer(blnIgnoreCase))
+        Dim intBinarySearchResult As Integer = Array.BinarySearch(aArray, strValue, New PartialMatchComparer(blnIgnoreCase))
         If intBinarySearchResult >= 0 Then
             strValue = strValue.ToLower
             Dim i As Integer
@@ -1384,7 +1382,7 @@ Partial Public Class frmMain
     ''' Comparer for the partial-match search. An element that starts with the searched value
     ''' compares as equal, so Array.BinarySearch can stop on any entry in the block of matches.
     ''' </summary>
-    Private Class aComparer : Implements IComparer(Of String)
+    Private Class PartialMatchComparer : Implements IComparer(Of String)
         Private mblnIgnoreCase As Boolean
 
         ''' <summary>
@@ -1563,7 +1561,7 @@ Partial Public Class frmMain
     ''' Flips the side the setting currently holds, so both menu items share this handler. The
     ''' keyboard and the lists move to opposite panels.
     ''' </summary>
-    Private Sub btnToggleSide_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles mnuDictionaryAlignToLeft.Click, mnuDictionaryAlignToRight.Click
+    Private Sub mnuDictionaryAlign_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles mnuDictionaryAlignToLeft.Click, mnuDictionaryAlignToRight.Click
         If gSettings.AutoCompleteSide = "0" Then
             mnuDictionaryAlignToLeft.Checked = False
             mnuDictionaryAlignToRight.Checked = True
@@ -1716,26 +1714,26 @@ Partial Public Class frmMain
         OpenDonateWebPage()
     End Sub
 
-    Private ae As Integer
+    Private mintDonateStep As Integer
 
     ''' <summary>
     ''' Animates the donate caption with 1, 2, 3, 4, 5, 5, 4, 3, 2, 1, 0 leading spaces. That is 11
     ''' ticks of 250 ms. It stops and restores the text once the menu is closed.
     ''' </summary>
-    Private Sub mTimer2_Tick(ByVal sender As Object, ByVal e As EventArgs) Handles mTimer2.Tick
+    Private Sub tmrDonate_Tick(ByVal sender As Object, ByVal e As EventArgs) Handles tmrDonate.Tick
         If mnuMainMenu.Visible Then
-            If ae <= 4 Then
-                ae += 1
-                mnuMMDonate.Text = New String(" "c, ae) & GetText(2011)
+            If mintDonateStep <= 4 Then
+                mintDonateStep += 1
+                mnuMMDonate.Text = New String(" "c, mintDonateStep) & GetText(2011)
             Else
-                ae += 1
-                mnuMMDonate.Text = New String(" "c, 11 - ae) & GetText(2011)
-                If ae >= 11 Then ae = 0
+                mintDonateStep += 1
+                mnuMMDonate.Text = New String(" "c, 11 - mintDonateStep) & GetText(2011)
+                If mintDonateStep >= 11 Then mintDonateStep = 0
             End If
         Else
-            mTimer2.Stop()
+            tmrDonate.Stop()
             mnuMMDonate.Text = GetText(2011)
-            ae = 0
+            mintDonateStep = 0
         End If
     End Sub
 End Class
