@@ -255,10 +255,10 @@ Public Class Settings
         KeyboardLayoutWatchrSpeed = cIni.ReadKey(mstrSection, _KeyboardLayoutWatchrSpeed, "1000")
         WindowHandleCaptureSpeed = cIni.ReadKey(mstrSection, _WindowHandleCaptureSpeed, "400")
         MoveCursor = cIni.ReadKey(mstrSection, _MoveCursor, "0")
-        KeyboardFile = cIni.ReadKey(mstrSection, _KeyboardFile, "<Default Keyboard>")
+        KeyboardFile = cIni.ReadKey(mstrSection, _KeyboardFile, gstrDefaultKeyboard)
         EditorKeyboardPanelWidth = cIni.ReadKey(mstrSection, _EditorKeyboardPanelWidth, "905")
 
-        HotkeyBarFile = cIni.ReadKey(mstrSection, _HotkeyBarFile, "<Default HotkeyBar>")
+        HotkeyBarFile = cIni.ReadKey(mstrSection, _HotkeyBarFile, gstrDefaultHotkeyBar)
         ActiveBorder = cIni.ReadKey(mstrSection, _ActiveBorder, "0")
 
         SN = cIni.ReadKey(mstrSection, "SN", String.Empty)

@@ -2,7 +2,7 @@ Public Class frmKeyboardEditor
 
 #Region "Properties"
     Public mDocumentTrack As New DocumentTrack
-    Private mblnRefreshMainForm As Integer
+    Private mintRefreshMainForm As Integer
     Public Mode As VKButton.Mode
     Private mSelectedButton As VKButton
     Private WithEvents tmrAutoSelect As New Timer
@@ -242,11 +242,11 @@ Public Class frmKeyboardEditor
         Dim strQuestion As String = "Do you want to save changes"
         ' Names in angle brackets are built-in templates, not files, so the question names no path
         ' for them.
-        If Me.mDocumentTrack.FileName = "<Default Keyboard>" OrElse
-            Me.mDocumentTrack.FileName = "<3D Keys>" OrElse
-            Me.mDocumentTrack.FileName = "<Windows 7 Keyboard>" OrElse
-            Me.mDocumentTrack.FileName = "<Default HotkeyBar>" OrElse
-            Me.mDocumentTrack.FileName = "<3D Keys HotkeyBar>" Then
+        If Me.mDocumentTrack.FileName = gstrDefaultKeyboard OrElse
+            Me.mDocumentTrack.FileName = gstr3DKeyboard OrElse
+            Me.mDocumentTrack.FileName = gstrWin7Keyboard OrElse
+            Me.mDocumentTrack.FileName = gstrDefaultHotkeyBar OrElse
+            Me.mDocumentTrack.FileName = gstr3DHotkeyBar Then
             ' The template name is cleared before asking, so FormClosed passes an empty file name
             ' to the main form.
             Me.mDocumentTrack.FileName = String.Empty
@@ -265,7 +265,7 @@ Public Class frmKeyboardEditor
             ' A plain exit adds 1 and every recorded change adds 2. FormClosed reloads the main
             ' form only when the total is above 1, so after any change it reloads from FileName,
             ' saved or not.
-            Me.mblnRefreshMainForm += 1
+            Me.mintRefreshMainForm += 1
         End If
     End Sub
 
@@ -275,7 +275,7 @@ Public Class frmKeyboardEditor
         Common.gSettings.SaveFormWindowState(Me)
         Common.gSettings.Save()
         'Show main form
-        If mblnRefreshMainForm > 1 Then
+        If mintRefreshMainForm > 1 Then
             If Me.Mode = VKButton.Mode.EditingNormalButton Then
                 frmMain.ReadKeyboard(Me.mDocumentTrack.FileName, True)
             Else
@@ -327,15 +327,15 @@ Public Class frmKeyboardEditor
     ''' Names in angle brackets load built-in resources, and anything else is read as a file path.
     ''' </summary>
     Private Sub ReadKeyboard(strFile As String)
-        If strFile = "<Default Keyboard>" Then
+        If strFile = gstrDefaultKeyboard Then
             Me.tblEditorTable.Read(My.Resources.kbDefaultKeyboard, Me.Mode)
-        ElseIf strFile = "<3D Keys>" Then
+        ElseIf strFile = gstr3DKeyboard Then
             Me.tblEditorTable.Read(My.Resources.kbKeys3D, Me.Mode)
-        ElseIf strFile = "<Windows 7 Keyboard>" Then
+        ElseIf strFile = gstrWin7Keyboard Then
             Me.tblEditorTable.Read(My.Resources.kbWin7, Me.Mode)
-        ElseIf strFile = "<Default HotkeyBar>" Then
+        ElseIf strFile = gstrDefaultHotkeyBar Then
             Me.tblEditorTable.Read(My.Resources.kbDefaultHotkey, Me.Mode)
-        ElseIf strFile = "<3D Keys HotkeyBar>" Then
+        ElseIf strFile = gstr3DHotkeyBar Then
             Me.tblEditorTable.Read(My.Resources.kbKeys3DHotkey, Me.Mode)
         Else
             Me.tblEditorTable.Read(strFile, Me.Mode)
@@ -420,11 +420,11 @@ Public Class frmKeyboardEditor
     Private Sub SaveToolStripMenuItem_Click(sender As Object, e As EventArgs) Handles SaveToolStripMenuItem.Click, SaveToolStripButton.Click
         ' Templates and unnamed layouts go to Save As, so a built-in template name is never used
         ' as a save target.
-        If Me.mDocumentTrack.FileName = "<Default Keyboard>" OrElse
-            Me.mDocumentTrack.FileName = "<3D Keys>" OrElse
-            Me.mDocumentTrack.FileName = "<Windows 7 Keyboard>" OrElse
-            Me.mDocumentTrack.FileName = "<Default HotkeyBar>" OrElse
-            Me.mDocumentTrack.FileName = "<3D Keys HotkeyBar>" OrElse
+        If Me.mDocumentTrack.FileName = gstrDefaultKeyboard OrElse
+            Me.mDocumentTrack.FileName = gstr3DKeyboard OrElse
+            Me.mDocumentTrack.FileName = gstrWin7Keyboard OrElse
+            Me.mDocumentTrack.FileName = gstrDefaultHotkeyBar OrElse
+            Me.mDocumentTrack.FileName = gstr3DHotkeyBar OrElse
             Me.mDocumentTrack.FileName = String.Empty Then
             SaveLayoutAs()
         Else
@@ -509,11 +509,11 @@ Public Class frmKeyboardEditor
         mSelectedButton = CreateKeyWithDefaultOptions()
     End Sub
 
-    Private Sub ToolStripButton1_Click(sender As Object, e As EventArgs) Handles tbNewButton.Click
+    Private Sub tbNewButton_Click(sender As Object, e As EventArgs) Handles tbNewButton.Click
         AddNewButton()
     End Sub
 
-    Private Sub ToolStripButton2_Click(sender As Object, e As EventArgs) Handles tbDelete.Click
+    Private Sub tbDelete_Click(sender As Object, e As EventArgs) Handles tbDelete.Click
         DeleteSelectedButtons()
     End Sub
 
@@ -621,7 +621,7 @@ Public Class frmKeyboardEditor
         Me.SaveToolStripButton.Enabled = blnEnabled
         Me.SaveToolStripMenuItem.Enabled = blnEnabled
         ' Each change adds 2 to the refresh counter read by FormClosed.
-        If blnEnabled Then Me.mblnRefreshMainForm += 2
+        If blnEnabled Then Me.mintRefreshMainForm += 2
     End Sub
 
     Private Sub PropertyGridKey_PropertyValueChanged(s As Object, e As System.Windows.Forms.PropertyValueChangedEventArgs) Handles PropertyGridKey.PropertyValueChanged
