@@ -481,9 +481,9 @@ Public Class MyTableLayoutPanel
     Private Function BuildProperty(ByVal btn As VKButton) As String
         Dim strText As New StringBuilder
         strText.AppendLine(GetOpenTag(KBXNames.Key))
-        strText.AppendLine(GetOpenTag(KBXNames.StrokeOnLeftClick) & btn.Options.StrokeOnLeftClick.ToString2 & GetCloseTag(KBXNames.StrokeOnLeftClick))
-        strText.AppendLine(GetOpenTag(KBXNames.StrokeOnRightClick) & btn.Options.StrokeOnRightClick.ToString2 & GetCloseTag(KBXNames.StrokeOnRightClick))
-        strText.AppendLine(GetOpenTag(KBXNames.StrokeOnMiddleClick) & btn.Options.StrokeOnMiddleClick.ToString2 & GetCloseTag(KBXNames.StrokeOnMiddleClick))
+        strText.AppendLine(GetOpenTag(KBXNames.StrokeOnLeftClick) & btn.Options.StrokeOnLeftClick.ToStoredString & GetCloseTag(KBXNames.StrokeOnLeftClick))
+        strText.AppendLine(GetOpenTag(KBXNames.StrokeOnRightClick) & btn.Options.StrokeOnRightClick.ToStoredString & GetCloseTag(KBXNames.StrokeOnRightClick))
+        strText.AppendLine(GetOpenTag(KBXNames.StrokeOnMiddleClick) & btn.Options.StrokeOnMiddleClick.ToStoredString & GetCloseTag(KBXNames.StrokeOnMiddleClick))
         strText.AppendLine(GetOpenTag(KBXNames.Repeat) & If(btn.Options.RepeatKeyStrok, "1", "0") & GetCloseTag(KBXNames.Repeat))
         strText.AppendLine(GetOpenTag(KBXNames.Type) & CInt(btn.Options.Type) & GetCloseTag(KBXNames.Type))
         strText.AppendLine(GetOpenTag(KBXNames.Text) & Security.SecurityElement.Escape(btn.Options.Text) & GetCloseTag(KBXNames.Text))

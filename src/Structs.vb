@@ -60,7 +60,7 @@ Public Structure KeyStroke
     ''' <summary>
     ''' Produces the "modifiers|scan" form the constructors read back.
     ''' </summary>
-    Public Function ToString2() As String
+    Public Function ToStoredString() As String
         Return $"{Modifiers}|{ScanCode}"
     End Function
     Public Overrides Function ToString$()

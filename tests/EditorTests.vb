@@ -85,9 +85,9 @@ Public Class EditorTests
                                                          s.btnOK.PerformClick()
                                                      End Sub)
                    e.tbNewButton.PerformClick()
-                   Assert.Equal("2|66", At(e, 0, 0).Options.StrokeOnLeftClick.ToString2)
+                   Assert.Equal("2|66", At(e, 0, 0).Options.StrokeOnLeftClick.ToStoredString)
                    Assert.Equal(VKButton.KeyType.Letter, At(e, 0, 0).Options.Type)
-                   Assert.Equal("2|116", At(e, 2, 0).Options.StrokeOnLeftClick.ToString2)
+                   Assert.Equal("2|116", At(e, 2, 0).Options.StrokeOnLeftClick.ToStoredString)
                    Assert.Equal("F5", At(e, 2, 0).Options.Text)
                    Assert.Equal(2, e.tblEditorTable.GetColumnSpan(At(e, 2, 0)))
                    Assert.Equal(Color.FromArgb(242, 247, 251), At(e, 2, 0).Options.BackColor)
@@ -167,7 +167,7 @@ Public Class EditorTests
                                                                      sc.chkShift.Checked = True
                                                                      sc.btnOK.PerformClick()
                                                                  End Sub)
-                   Assert.Equal("4|116", o.StrokeOnRightClick.ToString2)
+                   Assert.Equal("4|116", o.StrokeOnRightClick.ToStoredString)
                    Call New GridContext(o, "Sound").Edit(Sub(c)
                                                         Dim lst = c.Controls.OfType(Of ListBox).First
                                                         lst.SelectedIndex = 3

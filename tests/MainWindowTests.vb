@@ -316,7 +316,7 @@ Public Class MainWindowTests
         Dim k As New KeyStroke("6|65")
         Assert.Equal(6, k.Modifiers)
         Assert.Equal(65, k.ScanCode)
-        Assert.Equal("6|65", k.ToString2)
+        Assert.Equal("6|65", k.ToStoredString)
         Assert.Equal("Ctrl+Shift+A", k.ToString)
         Assert.Equal(2, New KeyStroke("67", 2).Modifiers)
         Assert.Equal("Alt+Win", New KeyStroke("9|0").ToString)
