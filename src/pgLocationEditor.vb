@@ -53,7 +53,7 @@ Public Class pgLocationEditor
     Private Sub btnMoveUp_Click(sender As Object, e As EventArgs) Handles btnMoveUp.Click
         ' Keys go from the top row down, so a key moving up frees its cell before the key below
         ' tries to enter it.
-        Dim intList As List(Of Integer) = SortDescending()
+        Dim intList As List(Of Integer) = SortSmallestFirst()
         For i = 0 To intList.Count - 1
             If SizeEditor Then
                 DecreaseRowSpan(SelectedButtons.Item(intList.Item(i)))
@@ -65,7 +65,7 @@ Public Class pgLocationEditor
     'move button to the bottom
     Private Sub btnMoveDown_Click(sender As Object, e As EventArgs) Handles btnMoveDown.Click
         ' Keys go from the bottom row up, so the lowest key moves out of the way first.
-        Dim intList As List(Of Integer) = SortAscending()
+        Dim intList As List(Of Integer) = SortLargestFirst()
         For i = 0 To intList.Count - 1
             If SizeEditor Then
                 IncreaseRowSpan(SelectedButtons.Item(intList.Item(i)))
@@ -78,7 +78,7 @@ Public Class pgLocationEditor
     Private Sub btnMoveRight_Click(sender As Object, e As EventArgs) Handles btnMoveRight.Click
         ' Keys go from the rightmost column to the leftmost, so the outer key clears the way
         ' first.
-        Dim intList As List(Of Integer) = SortAscending(True)
+        Dim intList As List(Of Integer) = SortLargestFirst(True)
         For i = 0 To intList.Count - 1
             If SizeEditor Then
                 IncreaseColumnSpan(SelectedButtons.Item(intList.Item(i)))
@@ -91,7 +91,7 @@ Public Class pgLocationEditor
     Private Sub btnMoveLeft_Click(sender As Object, e As EventArgs) Handles btnMoveLeft.Click
         ' Keys go from the leftmost column to the rightmost, so the outer key clears the way
         ' first.
-        Dim intList As List(Of Integer) = SortDescending(True)
+        Dim intList As List(Of Integer) = SortSmallestFirst(True)
         For i = 0 To intList.Count - 1
             If SizeEditor Then
                 DecreaseColumnSpan(SelectedButtons.Item(intList.Item(i)))
@@ -199,28 +199,25 @@ Public Class pgLocationEditor
     ''' example, rows 2, 0, 5 give 2, 0, 1. Equal values keep list order. It sorts by the stored
     ''' Options.Location, not the key's current cell in the panel.
     ''' </summary>
-    Private Function SortAscending(Optional blnByColumn As Boolean = False) As List(Of Integer)
+    Private Function SortLargestFirst(Optional blnByColumn As Boolean = False) As List(Of Integer)
         Dim intList As New List(Of Integer)
-        Dim intMinIndex As Integer
-        Dim intMin As Integer
+        Dim intLargest As Integer
+        Dim intValue As Integer
         Dim intIndex As Integer
-        Dim tmpList As New List(Of Integer)
 
         For i = 0 To SelectedButtons.Count - 1
-            intMinIndex = -1
-            'we want to always find the largest number as minimum for orderd ascending
+            intLargest = -1
             For ii = 0 To SelectedButtons.Count - 1
                 If blnByColumn Then
-                    intMin = SelectedButtons.Item(ii).Options.Location.Column
+                    intValue = SelectedButtons.Item(ii).Options.Location.Column
                 Else
-                    intMin = SelectedButtons.Item(ii).Options.Location.Row
+                    intValue = SelectedButtons.Item(ii).Options.Location.Row
                 End If
-                If intMin > intMinIndex AndAlso Not tmpList.Contains(ii) Then
-                    intMinIndex = intMin
+                If intValue > intLargest AndAlso Not intList.Contains(ii) Then
+                    intLargest = intValue
                     intIndex = ii
                 End If
             Next
-            tmpList.Add(intIndex)
             intList.Add(intIndex)
         Next
         Return intList
@@ -230,28 +227,26 @@ Public Class pgLocationEditor
     ''' Returns indices from the smallest row, or column, to the largest. For example, rows 2, 0, 5
     ''' give 1, 0, 2. Equal values keep list order.
     ''' </summary>
-    Private Function SortDescending(Optional blnByColumn As Boolean = False) As List(Of Integer)
+    Private Function SortSmallestFirst(Optional blnByColumn As Boolean = False) As List(Of Integer)
         Dim intList As New List(Of Integer)
-        Dim intMinIndex As Integer
-        Dim intMin As Integer
-        Dim tmpList As New List(Of Integer)
-        Dim index As Integer
+        Dim intSmallest As Integer
+        Dim intValue As Integer
+        Dim intIndex As Integer
 
         For i = 0 To SelectedButtons.Count - 1
-            intMinIndex = 1000000
+            intSmallest = 1000000
             For ii = 0 To SelectedButtons.Count - 1
                 If blnByColumn Then
-                    index = SelectedButtons.Item(ii).Options.Location.Column
+                    intValue = SelectedButtons.Item(ii).Options.Location.Column
                 Else
-                    index = SelectedButtons.Item(ii).Options.Location.Row
+                    intValue = SelectedButtons.Item(ii).Options.Location.Row
                 End If
-                If index < intMinIndex AndAlso Not tmpList.Contains(ii) Then
-                    intMinIndex = index
-                    intMin = ii
+                If intValue < intSmallest AndAlso Not intList.Contains(ii) Then
+                    intSmallest = intValue
+                    intIndex = ii
                 End If
             Next
-            tmpList.Add(intMin)
-            intList.Add(intMin)
+            intList.Add(intIndex)
         Next
         Return intList
     End Function
