@@ -69,10 +69,10 @@ Public Class KeyCodeTranslator
 		' is on.
 		Dim bytKeyState(255) As Byte
 
-		' 0x10 is the Shift key; the high bit 0x80 marks a key as pressed.
-		If blnShiftState = True Then bytKeyState(&H10) = &H80
-		' 0x14 is Caps Lock; the low bit 1 marks a toggle key as on.
-		If blnCapsLockState = True Then bytKeyState(&H14) = 1
+		' The high bit 0x80 marks a key as pressed.
+		If blnShiftState = True Then bytKeyState(VirtualKeys.Code.Shift) = &H80
+		' The low bit 1 marks a toggle key as on.
+		If blnCapsLockState = True Then bytKeyState(VirtualKeys.Code.CapsLock) = 1
 
 		Dim stbKey As New System.Text.StringBuilder(8)
 		Dim intResult As Integer = KeyCodeTranslator.ToUnicodeEx(intKeyCode, intKeyCode, bytKeyState, stbKey, stbKey.Capacity, 0, ptrLayoutId)

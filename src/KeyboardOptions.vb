@@ -230,19 +230,19 @@ Public Class KeyboardOptions
             If mOwner.Name <> mstrEditorTable Then
                 Return
             End If
-            Dim obj = DirectCast(mOwner.FindForm(), frmKeyboardEditor)
+            Dim frmEditor = DirectCast(mOwner.FindForm(), frmKeyboardEditor)
             ' A collapsed panel also drops the value, so a width set while hidden is not kept.
-            If obj.spKeyboard.Panel2Collapsed Then
+            If frmEditor.spKeyboard.Panel2Collapsed Then
                 Return
             End If
             ' Values under the panel's minimum are raised to it.
-            If value < obj.spKeyboard.Panel2MinSize Then
-                value = obj.spKeyboard.Panel2MinSize
+            If value < frmEditor.spKeyboard.Panel2MinSize Then
+                value = frmEditor.spKeyboard.Panel2MinSize
             End If
             mintAutoCompleteWidth = value
             ' Places the splitter so Panel2 is exactly value pixels wide: width 800, splitter 4
             ' and value 200 give distance 596.
-            obj.spKeyboard.SplitterDistance = obj.spKeyboard.Width - obj.spKeyboard.SplitterWidth - value
+            frmEditor.spKeyboard.SplitterDistance = frmEditor.spKeyboard.Width - frmEditor.spKeyboard.SplitterWidth - value
         End Set
     End Property
 End Class

@@ -190,8 +190,7 @@ Public NotInheritable Class Language
 
 			If intIndex >= 0 Then
 				strLeft = strRes.Substring(0, intIndex)
-				' 2 is the length of the placeholder.
-				strRight = strRes.Substring(intIndex + 2)
+				strRight = strRes.Substring(intIndex + mstrStringVar.Length)
 				strRes = strLeft + strValue(intCount) + strRight
 			End If
 		Next
@@ -223,7 +222,7 @@ Public NotInheritable Class Language
 
 			If intIndex >= 0 Then
 				strLeft = strRes.Substring(0, intIndex)
-				strRight = strRes.Substring(intIndex + 2)
+				strRight = strRes.Substring(intIndex + mstrNumericVar.Length)
 				strRes = strLeft + strValue(intCount) + strRight
 			End If
 		Next
@@ -358,7 +357,7 @@ Public NotInheritable Class Language
 						If IsNumeric(tmp.Text) = True Then
 							tmp.Tag = tmp.Text
 						Else
-							tmp.Tag = "0"c.ToString
+							tmp.Tag = "0"
 						End If
 					End If
 
@@ -396,7 +395,7 @@ Public NotInheritable Class Language
 					If IsNumeric(mnuItem.Text) = True Then
 						mnuItem.Tag = mnuItem.Text
 					Else
-						mnuItem.Tag = "0"c.ToString
+						mnuItem.Tag = "0"
 					End If
 				End If
 
@@ -420,7 +419,7 @@ Public NotInheritable Class Language
 				If IsNumeric(mnuItem.Text) = True Then
 					mnuItem.Tag = mnuItem.Text
 				Else
-					mnuItem.Tag = "0"c.ToString
+					mnuItem.Tag = "0"
 				End If
 			End If
 

@@ -114,10 +114,9 @@ Public Class VKButton
     Private Sub VKButton_DragDrop(sender As Object, e As System.Windows.Forms.DragEventArgs) Handles Me.DragDrop, lblNormalText.DragDrop, lblShiftText.DragDrop
         If Me.TypingMode = Mode.EditingNormalButton OrElse TypingMode = Mode.EditingHotkeyButton Then
             Dim btnSender As VKButton = e.Data.GetData(GetType(VKButton))
-            ' The sender may be one of the key's labels; the drop target is this key.
-            Dim btn As VKButton = Me
             Dim MyTable As MyTableLayoutPanel = btnSender.Parent
-            MyTable.SwapButton(btnSender, btn)
+            ' The sender may be one of the key's labels; the drop target is this key.
+            MyTable.SwapButton(btnSender, Me)
             frmKeyboardEditor.SetSaveButtonState(True)
             frmKeyboardEditor.InitPropertyGrid()
         End If

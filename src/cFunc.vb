@@ -9,10 +9,10 @@ Public Class cFunc
     ''' <summary>Replaces "AppDir:\" by the value of gstrApplicationFolder</summary>
     Public Shared Function ConvertVariablePathToReal(ByVal strPath As String) As String
 
-        ' The match ignores case, and Substring(8) drops "AppDir:\". With folder "C:\vkb\",
+        ' The match ignores case, and the substring drops "AppDir:\". With folder "C:\vkb\",
         ' "appdir:\snd\a.wav" becomes "C:\vkb\snd\a.wav" before %VAR% expansion.
         If strPath.ToLower.StartsWith(mstrAppDir.ToLower) Then
-            strPath = gstrApplicationFolder & strPath.Substring(8)
+            strPath = gstrApplicationFolder & strPath.Substring(mstrAppDir.Length)
         End If
         Return Environment.ExpandEnvironmentVariables(strPath)
 

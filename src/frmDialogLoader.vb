@@ -8,12 +8,12 @@ Public Class frmDialogLoader
     Public SelectedFile As String
     Public Filter As String
 
-    Private Sub Form1_Load(sender As Object, e As EventArgs) Handles MyBase.Load
+    Private Sub frmDialogLoader_Load(sender As Object, e As EventArgs) Handles MyBase.Load
         ' Transparent, so only the file picker is seen.
         Me.Opacity = 0
     End Sub
 
-    Private Sub Form1_Shown(sender As Object, e As EventArgs) Handles MyBase.Shown
+    Private Sub frmDialogLoader_Shown(sender As Object, e As EventArgs) Handles MyBase.Shown
         Dim ofd As New OpenFileDialog
         ofd.Filter = Filter
         If ofd.ShowDialog = Windows.Forms.DialogResult.OK Then

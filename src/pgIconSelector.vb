@@ -32,7 +32,7 @@ Public Class pgIconSelector
         mEditorService.CloseDropDown()
     End Sub
 
-    Private Sub pgImageSelector_Load(sender As Object, e As EventArgs) Handles MyBase.Load
+    Private Sub pgIconSelector_Load(sender As Object, e As EventArgs) Handles MyBase.Load
         ' Only pictures placed directly in Panel1 get the click handler, so a new built-in icon
         ' must sit there and not in Panel2.
         For Each Ctl As Control In Panel1.Controls
