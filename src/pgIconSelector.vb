@@ -27,7 +27,7 @@ Public Class pgIconSelector
         mEditorService.CloseDropDown()
     End Sub
 
-    Private Sub PictureBox1_Click(sender As Object, e As EventArgs)
+    Private Sub PictureBox_Click(sender As Object, e As EventArgs)
         SelectedImage = DirectCast(sender, PictureBox).Image
         mEditorService.CloseDropDown()
     End Sub
@@ -37,7 +37,7 @@ Public Class pgIconSelector
         ' must sit there and not in Panel2.
         For Each Ctl As Control In Panel1.Controls
             If TypeOf (Ctl) Is PictureBox Then
-                AddHandler Ctl.Click, AddressOf PictureBox1_Click
+                AddHandler Ctl.Click, AddressOf PictureBox_Click
             End If
         Next
     End Sub

@@ -12,14 +12,14 @@ Public Class pgKBImageSelector
     End Sub
 
     Private Sub btnBrowse_Click(sender As Object, e As EventArgs) Handles btnBrowse.Click
-        Dim file As New frmDialogLoader
+        Dim f As New frmDialogLoader
         ' Showing the dialog through the editor service keeps it owned by the property grid while
         ' the drop-down is open.
-        If mEditorService.ShowDialog(file) = DialogResult.OK Then
-            SelectedImage = Image.FromStream(New IO.MemoryStream(IO.File.ReadAllBytes(file.SelectedFile)))
+        If mEditorService.ShowDialog(f) = DialogResult.OK Then
+            SelectedImage = Image.FromStream(New IO.MemoryStream(IO.File.ReadAllBytes(f.SelectedFile)))
             mEditorService.CloseDropDown()
         End If
-        file.Dispose()
+        f.Dispose()
     End Sub
     Private Sub btnRemove_Click(sender As Object, e As EventArgs) Handles btnRemove.Click
         OwnerTable.BackgroundImage = Nothing
@@ -28,7 +28,7 @@ Public Class pgKBImageSelector
     End Sub
 
 
-    Private Sub PictureBox1_Click(sender As System.Object, e As System.EventArgs)
+    Private Sub PictureBox_Click(sender As System.Object, e As System.EventArgs)
         SelectedImage = CType(sender, PictureBox).BackgroundImage
         mEditorService.CloseDropDown()
     End Sub
@@ -42,7 +42,7 @@ Public Class pgKBImageSelector
 
         For Each ctl In Panel1.Controls
             If TypeOf ctl Is PictureBox Then
-                AddHandler ctl.Click, AddressOf PictureBox1_Click
+                AddHandler ctl.Click, AddressOf PictureBox_Click
             End If
         Next
 
