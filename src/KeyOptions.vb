@@ -39,7 +39,7 @@ Public Class KeyOptions
     Private mImageOnClick As Image
     Private mIcon As Image
 
-    Private mImageAlign As ContentAlignment
+    Private mIconAlign As ContentAlignment
     Private mblnBorderVisible As Boolean
     Private mintBorderWidth As Integer
     Private mBorderColor As BorderColors
@@ -299,10 +299,10 @@ Public Class KeyOptions
     <DefaultValue(ContentAlignment.MiddleCenter)>
     Public Property IconAlign As ContentAlignment
         Get
-            Return mImageAlign
+            Return mIconAlign
         End Get
         Set(value As ContentAlignment)
-            mImageAlign = value
+            mIconAlign = value
             mOwner.SetControlAlignment(mOwner.picKeyIcon, value)
         End Set
     End Property

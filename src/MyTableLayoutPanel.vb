@@ -967,8 +967,8 @@ Public Class MyTableLayoutPanel
     ''' becomes the only selected one.
     ''' </summary>
     Public Function RepeatButton(ByVal btn As VKButton) As VKButton
-        Dim Size As CellData = Me.GetBiggestEmptyCell(btn.Options.Size.Width)
-        If Size.InTable = False Then Return Nothing
+        Dim objCellData As CellData = Me.GetBiggestEmptyCell(btn.Options.Size.Width)
+        If objCellData.InTable = False Then Return Nothing
         Dim objVKB As New VKButton
         objVKB.Options.BackColor = btn.Options.BackColor
         objVKB.Options.BackColorOnClick = btn.Options.BackColorOnClick
@@ -988,7 +988,7 @@ Public Class MyTableLayoutPanel
         objVKB.Options.Image = btn.Options.Image
         objVKB.Options.ImageOnClick = btn.Options.ImageOnClick
         objVKB.Options.ImageOnHover = btn.Options.ImageOnHover
-        objVKB.Options.Location = Size
+        objVKB.Options.Location = objCellData
         objVKB.Options.Margin = btn.Options.Margin
         objVKB.Options.RepeatKeyStrok = btn.Options.RepeatKeyStrok
         objVKB.Options.ShiftText = btn.Options.ShiftText
@@ -1008,9 +1008,9 @@ Public Class MyTableLayoutPanel
         objVKB.Options.Type = btn.Options.Type
         objVKB.TypingMode = btn.TypingMode
 
-        Me.Controls.Add(objVKB, Size.Column, Size.Row)
-        Me.SetColumnSpan(objVKB, Size.Span)
-        objVKB.Options.Size = New MySize(Size.Span, 1)
+        Me.Controls.Add(objVKB, objCellData.Column, objCellData.Row)
+        Me.SetColumnSpan(objVKB, objCellData.Span)
+        objVKB.Options.Size = New MySize(objCellData.Span, 1)
         objVKB.Loading = False
         objVKB.DrawBorders()
         Me.UnSelectAll()
